@@ -32,21 +32,12 @@ Partial Module Main
 
             ' IsDate is false for the non-date value Project gives an unset actual date, so only
             ' tasks that have started and not finished pass.
-            If sEmptyField = "" AndAlso (IsDate(objProject.ActiveCell.Task.ActualStart) And _
+            If objProject.ActiveCell.Text = "" AndAlso (IsDate(objProject.ActiveCell.Task.ActualStart) And _
                 Not IsDate(objProject.ActiveCell.Task.ActualFinish)) Then
                 ' sProgVal is filled only when progress is not tracked by status date. Column 17
                 ' reads it under the same test, so the two checks must change together.
                 If sProgressType <> "Status Date" Then
-                    If sProgressType = "% Complete" Then
-                        sProgVal = objProject.ActiveCell.Task.PercentComplete
-                    ElseIf sProgressType = "Phy % Complete" Then
-                        sProgVal = objProject.ActiveCell.Task.PhysicalPercentComplete
-                    Else
-                        ' Any other progress setting is taken as a field name and read through its
-                        ' field constant.
-                        sProgVal = objProject.ActiveCell.Task.GetField(objProject.FieldNameToFieldConstant(sProgressType))
-                    End If
-
+                    sProgVal = Get_Progress(objProject.ActiveCell.Task)
                 End If
                 ' SelectTaskField moves only the column, so the active row and its Task stay the
                 ' same. A field name left blank stores an empty string instead.
@@ -63,18 +54,7 @@ Partial Module Main
                     sOrg1Value = ""
                 End If
 
-                ' The match on Text30 ignores case. It tags the name with " (B)" when the first
-                ' string appears anywhere, and with " (A)" for the two exact values or the
-                ' three-letter prefix. Otherwise the name is used unchanged.
-                If InStr(UCase(objProject.ActiveCell.Task.Text30), "BOEING") > 0 Then
-                    sDescValueAll = objProject.ActiveCell.Task.Name & " (B)"
-                ElseIf UCase(objProject.ActiveCell.Task.Text30) = "SDACS" Or _
-                        UCase(objProject.ActiveCell.Task.Text30) = "TSRM" Or _
-                       (UCase(Left(objProject.ActiveCell.Task.Text30, 3)) = "ATK") Then
-                    sDescValueAll = objProject.ActiveCell.Task.Name & " (A)"
-                Else
-                    sDescValueAll = objProject.ActiveCell.Task.Name
-                End If
+                sDescValueAll = Get_Description(objProject.ActiveCell.Task)
 
                 ' The five branches differ only in the array and counter they write, so any change
                 ' to the column layout must be made in all five.
@@ -344,6 +324,37 @@ Partial Module Main
         ' Reached when no predecessor passed the in-progress test or sPathLevel matched none of
         ' the five levels.
         Find_Pred_IP = False                        ' Not Successful
+    End Function
+
+    ''' <summary>
+    ''' The task's progress in the profile's progress type: % Complete, Phy % Complete, or any
+    ''' other setting taken as a field name and read through its field constant.
+    ''' </summary>
+    Public Function Get_Progress(ByVal oTask As Object) As Object
+        If sProgressType = "% Complete" Then
+            Get_Progress = oTask.PercentComplete
+        ElseIf sProgressType = "Phy % Complete" Then
+            Get_Progress = oTask.PhysicalPercentComplete
+        Else
+            Get_Progress = oTask.GetField(objProject.FieldNameToFieldConstant(sProgressType))
+        End If
+    End Function
+
+    ''' <summary>
+    ''' The task's name as a path row describes it. The match on Text30 ignores case. It tags the
+    ''' name with " (B)" when the first string appears anywhere, and with " (A)" for the two exact
+    ''' values or the three-letter prefix. Otherwise the name is used unchanged.
+    ''' </summary>
+    Public Function Get_Description(ByVal oTask As Object) As String
+        If InStr(UCase(oTask.Text30), "BOEING") > 0 Then
+            Get_Description = oTask.Name & " (B)"
+        ElseIf UCase(oTask.Text30) = "SDACS" Or _
+                UCase(oTask.Text30) = "TSRM" Or _
+               (UCase(Left(oTask.Text30, 3)) = "ATK") Then
+            Get_Description = oTask.Name & " (A)"
+        Else
+            Get_Description = oTask.Name
+        End If
     End Function
 
 End Module
