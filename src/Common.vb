@@ -161,7 +161,8 @@ Module Common
 30:     bSettingProfile = True
 40:     cbProfile.Items.Clear()
 50:     For Each sProfile As String In regProfiles.GetSubKeyNames()
-60:         cbProfile.Items.Add(sProfile)
+            ' The working profile keeps its own spelling (Mono's registry gives key names lower-cased).
+60:         cbProfile.Items.Add(If(LCase(sProfile) = LCase(WorkingProfile.ProfileName), WorkingProfile.ProfileName, sProfile))
 70:     Next
 80:     regProfiles.Close()
 90:     cbProfile.SelectedIndex = cbProfile.FindStringExact(WorkingProfile.ProfileName)

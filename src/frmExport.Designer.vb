@@ -88,17 +88,17 @@ Partial Class frmExport
         'colName
         '
         Me.colName.Text = "Name"
-        Me.colName.Width = 170
+        Me.colName.Width = 160
         '
         'colFolder
         '
         Me.colFolder.Text = "Folder"
-        Me.colFolder.Width = 230
+        Me.colFolder.Width = 220
         '
         'colModified
         '
         Me.colModified.Text = "Modified"
-        Me.colModified.Width = 120
+        Me.colModified.Width = 140
         '
         'colSize
         '

@@ -751,7 +751,7 @@ L0:
 70:         End If
 80:     End If
 
-90:     SaveRegSetting("Profiles\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", cbLists.Text)
+90:     SaveSetting("CriticalPath2020", "Profiles\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", cbLists.Text)
 
 100:    On Error GoTo 0
 110:    Exit Sub

@@ -274,7 +274,7 @@ Public Class frmMain
         Call Do_OutlineShowAllTasks()
 
         sTableName = objProject.ActiveProject.CurrentTable
-        SaveSetting("CriticalPath", "Profiles" & "\" & WorkingProfile.ProfileName, "LastListSelected", cbLists.Text)
+        SaveSetting("CriticalPath2020", "Profiles" & "\" & WorkingProfile.ProfileName, "LastListSelected", cbLists.Text)
 
 
         If cbLists.Text <> "" And cbLists.Text <> "Not Applicable" Then
@@ -714,7 +714,7 @@ Err_HndlR:
 
         ' sMilesVersion keeps the last listed file-extension key found.
         For Each strSubKey In regKey.GetSubKeyNames()
-            If strSubKey = "Milestones" Then isMilesProInstalled = True
+            If strSubKey.ToLower = "milestones" Then isMilesProInstalled = True
             Select Case strSubKey.ToLower
                 Case ".mlj"
                     sMilesVersion = strSubKey.ToLower
