@@ -50,147 +50,151 @@ Unknown:
     End Function
 
     ''' <summary>
-    ''' Charts the paths Gather_Path_Info tagged. The tagged rows, sorted by path, Finish and Start,
-    ''' fill P1Array to P5Array; each path is joined where it leaves and meets a lower path, its
-    ''' in-progress predecessor is added and the tags are rewritten to match. The master
-    ''' descriptions and the path details are written when the profile asks for them, and the
-    ''' chart itself last, so it is the one left open.
+    ''' Charts the paths Gather_Path_Info tagged. Each path's array opens with the in-progress
+    ''' predecessor of its first task, the immediate cause, when Find_Pred_IP finds one, and goes on
+    ''' with the tagged rows, sorted by Finish and Start. The paths are joined where they leave and
+    ''' meet a lower path and the tags rewritten to match. The master descriptions and the path
+    ''' details are written when the profile asks for them, and the chart itself last, so it is the
+    ''' one left open.
     ''' </summary>
     Sub Create_Charts()
 
 10:     Dim oTask As Object
 20:     Dim iPath, iRow, iRows, iPathsFound, iLinesPerPage As Integer
 30:     Dim aPaths() As Object
-40:     Dim iPathRows(5), iStartRow(5) As Integer
+40:     Dim iStartRow(5) As Integer
 50:     Dim sFloats(5) As String
+60:     Dim oPathTasks() As List(Of Object) = {Nothing, New List(Of Object), New List(Of Object), New List(Of Object), New List(Of Object), New List(Of Object)}
 
-60:     On Error GoTo errHandler
-70:     Call StatBar("Creating Chart")
+70:     On Error GoTo errHandler
+80:     Call StatBar("Creating Chart")
+90:     objProject.SelectSheet()
+100:    iRows = objProject.ActiveSelection.Tasks.Count
+110:    For Each oTask In objProject.ActiveSelection.Tasks
+120:        oPathTasks(CInt(Right(oTask.GetField(objProject.FieldNameToFieldConstant(sEmptyField)), 1))).Add(oTask)
+130:    Next
+140:    ReDim P1Array(iRows + 1, 17)
+150:    ReDim P2Array(iRows + 1, 17)
+160:    ReDim P3Array(iRows + 1, 17)
+170:    ReDim P4Array(iRows + 1, 17)
+180:    ReDim P5Array(iRows + 1, 17)
+190:    aPaths = {Nothing, P1Array, P2Array, P3Array, P4Array, P5Array}
+200:    Parray1Count = 0 : Parray2Count = 0 : Parray3Count = 0 : Parray4Count = 0 : Parray5Count = 0
 
-        '   Fill the path arrays from the tagged rows
-80:     objProject.SelectSheet()
-90:     iRows = objProject.ActiveSelection.Tasks.Count
-100:    ReDim P1Array(iRows + 1, 17)
-110:    ReDim P2Array(iRows + 1, 17)
-120:    ReDim P3Array(iRows + 1, 17)
-130:    ReDim P4Array(iRows + 1, 17)
-140:    ReDim P5Array(iRows + 1, 17)
-150:    aPaths = {Nothing, P1Array, P2Array, P3Array, P4Array, P5Array}
-160:    For Each oTask In objProject.ActiveSelection.Tasks
-170:        iPath = CInt(Right(oTask.GetField(objProject.FieldNameToFieldConstant(sEmptyField)), 1))
-180:        iPathRows(iPath) = iPathRows(iPath) + 1
-190:        Call Set_Path_Row(aPaths(iPath), iPathRows(iPath), iPath, oTask)
+        '   Find needs every task shown
+210:    objProject.FilterApply("&All Tasks")
+220:    For iPath = 1 To 5
+230:        If oPathTasks(iPath).Count > 0 Then Call Find_Pred_IP(oPathTasks(iPath)(0).UniqueIDPredecessors, CStr(iPath))
+240:    Next
+        ' 1 where the path opens with an in-progress predecessor, else 0
+250:    Dim iIPRows() As Integer = {0, Parray1Count, Parray2Count, Parray3Count, Parray4Count, Parray5Count}
+260:    Dim iCounts() As Integer = CType(iIPRows.Clone(), Integer())
+270:    For iPath = 1 To 5
+280:        For Each oTask In oPathTasks(iPath)
+290:            iCounts(iPath) = iCounts(iPath) + 1
+300:            Call Set_Path_Row(aPaths(iPath), iCounts(iPath), iPath, oTask)
+310:        Next
             ' A path's float is its Total Slack, with the sign put back by hand as Set_Paths does.
-200:        If iPathRows(iPath) = 1 And oTask.TotalSlack < 0 Then sFloats(iPath) = "-" & objProject.DurationFormat(Math.Abs(oTask.TotalSlack), iDurationUnit)
-210:        If iPathRows(iPath) = 1 And oTask.TotalSlack >= 0 Then sFloats(iPath) = objProject.DurationFormat(oTask.TotalSlack, iDurationUnit)
-220:    Next
-230:    Parray1Count = iPathRows(1) : Parray2Count = iPathRows(2) : Parray3Count = iPathRows(3) : Parray4Count = iPathRows(4) : Parray5Count = iPathRows(5)
-240:    sPath1Float = sFloats(1) : sPath2Float = sFloats(2) : sPath3Float = sFloats(3) : sPath4Float = sFloats(4) : sPath5Float = sFloats(5)
+320:        If oPathTasks(iPath).Count > 0 AndAlso oPathTasks(iPath)(0).TotalSlack < 0 Then sFloats(iPath) = "-" & objProject.DurationFormat(Math.Abs(oPathTasks(iPath)(0).TotalSlack), iDurationUnit)
+330:        If oPathTasks(iPath).Count > 0 AndAlso oPathTasks(iPath)(0).TotalSlack >= 0 Then sFloats(iPath) = objProject.DurationFormat(oPathTasks(iPath)(0).TotalSlack, iDurationUnit)
+340:    Next
+350:    Parray1Count = iCounts(1) : Parray2Count = iCounts(2) : Parray3Count = iCounts(3) : Parray4Count = iCounts(4) : Parray5Count = iCounts(5)
+360:    sPath1Float = sFloats(1) : sPath2Float = sFloats(2) : sPath3Float = sFloats(3) : sPath4Float = sFloats(4) : sPath5Float = sFloats(5)
 
         '   Where each path leaves a lower path (its first task's predecessors) and joins one (its
         '   last task's successors)
-250:    iP2BegConn = parseForPath(P2Array(1, 11), "2", "Latest")
-260:    iP2EndConn = parseForPath(P2Array(Parray2Count, 10), "2", "Earliest")
-270:    iP3BegConn = parseForPath(P3Array(1, 11), "3", "Latest")
-280:    iP3EndConn = parseForPath(P3Array(Parray3Count, 10), "3", "Earliest")
-290:    iP4BegConn = parseForPath(P4Array(1, 11), "4", "Latest")
-300:    iP4EndConn = parseForPath(P4Array(Parray4Count, 10), "4", "Earliest")
-310:    iP5BegConn = parseForPath(P5Array(1, 11), "5", "Latest")
-320:    iP5EndConn = parseForPath(P5Array(Parray5Count, 10), "5", "Earliest")
+370:    iP2BegConn = parseForPath(P2Array(iIPRows(2) + 1, 11), "2", "Latest")
+380:    iP2EndConn = parseForPath(P2Array(Parray2Count, 10), "2", "Earliest")
+390:    iP3BegConn = parseForPath(P3Array(iIPRows(3) + 1, 11), "3", "Latest")
+400:    iP3EndConn = parseForPath(P3Array(Parray3Count, 10), "3", "Earliest")
+410:    iP4BegConn = parseForPath(P4Array(iIPRows(4) + 1, 11), "4", "Latest")
+420:    iP4EndConn = parseForPath(P4Array(Parray4Count, 10), "4", "Earliest")
+430:    iP5BegConn = parseForPath(P5Array(iIPRows(5) + 1, 11), "5", "Latest")
+440:    iP5EndConn = parseForPath(P5Array(Parray5Count, 10), "5", "Earliest")
+450:    Call ReTagPaths()
 
-        '   Each path's in-progress predecessor goes after its rows; Find needs every task shown
-330:    objProject.FilterApply("&All Tasks")
-340:    Call Find_Pred_IP(P1Array(1, 11), "1")
-350:    Call Find_Pred_IP(P2Array(1, 11), "2")
-360:    Call Find_Pred_IP(P3Array(1, 11), "3")
-370:    Call Find_Pred_IP(P4Array(1, 11), "4")
-380:    Call Find_Pred_IP(P5Array(1, 11), "5")
-390:    Call ReTagPaths()
-
-400:    Dim iCounts() As Integer = {0, Parray1Count, Parray2Count, Parray3Count, Parray4Count, Parray5Count}
         ' The master descriptions read only the paths that were found.
-410:    For iPath = 1 To 5
-420:        If iCounts(iPath) > 0 Then iPathsFound = iPath
-430:        If iPath > 1 Then iStartRow(iPath) = iStartRow(iPath - 1) + iCounts(iPath - 1)
-440:    Next
-450:    If iNumPaths > iPathsFound Then iNumPaths = iPathsFound
-460:    If bExportMasterDesc Then Call CreateMasterDescriptions()
-470:    If objmilestones Is Nothing Then objmilestones = CreateObject("Milestones")
+460:    For iPath = 1 To 5
+470:        If iCounts(iPath) > 0 Then iPathsFound = iPath
+480:        If iPath > 1 Then iStartRow(iPath) = iStartRow(iPath - 1) + iCounts(iPath - 1)
+490:    Next
+500:    If iNumPaths > iPathsFound Then iNumPaths = iPathsFound
+510:    If bExportMasterDesc Then Call CreateMasterDescriptions()
+520:    If objmilestones Is Nothing Then objmilestones = CreateObject("Milestones")
 
         '   One detail file per path, with the two custom columns
-480:    If bExportPaths Then
-490:        For iPath = 1 To iNumPaths
-500:            Call StatBar("Creating Path " & iPath & " Detail")
-510:            objmilestones.Template(sTemplateLocation & "\CriticalPathItemDesc.MTP")
-520:            Call GetTemplateFields()
-530:            objmilestones.SetColumnProperty(3, "HeadingLine1", sDtlPathCol1Name)
-540:            objmilestones.SetColumnProperty(4, "HeadingLine1", sDtlPathCol2Name)
-550:            For iRow = 1 To iCounts(iPath)
-560:                Call Put_Path_Row(iRow, aPaths(iPath), iRow, sFloats(iPath))
-570:                objmilestones.PutCell(iRow, 3, aPaths(iPath)(iRow, 7))
-580:                objmilestones.PutCell(iRow, 4, aPaths(iPath)(iRow, 0))
-590:            Next
-600:            objmilestones.SetTitle1("PATH " & iPath & " TO " & UCase(sMSID))
-610:            objmilestones.SetTitle2(sMSIDName)
-620:            objmilestones.Save(sSaveLocation & "\" & ValidateString(UCase(sFNameText)) & " Path " & iPath & " Detail" & sMilesVersion)
-630:            objmilestones.Close()
-640:            objmilestones = CreateObject("Milestones")
-650:        Next
-660:    End If
+530:    If bExportPaths Then
+540:        For iPath = 1 To iNumPaths
+550:            Call StatBar("Creating Path " & iPath & " Detail")
+560:            objmilestones.Template(sTemplateLocation & "\CriticalPathItemDesc.MTP")
+570:            Call GetTemplateFields()
+580:            objmilestones.SetColumnProperty(3, "HeadingLine1", sDtlPathCol1Name)
+590:            objmilestones.SetColumnProperty(4, "HeadingLine1", sDtlPathCol2Name)
+600:            For iRow = 1 To iCounts(iPath)
+610:                Call Put_Path_Row(iRow, aPaths(iPath), iRow, sFloats(iPath))
+620:                objmilestones.PutCell(iRow, 3, aPaths(iPath)(iRow, 7))
+630:                objmilestones.PutCell(iRow, 4, aPaths(iPath)(iRow, 0))
+640:            Next
+650:            objmilestones.SetTitle1("PATH " & iPath & " TO " & UCase(sMSID))
+660:            objmilestones.SetTitle2(sMSIDName)
+670:            objmilestones.Save(sSaveLocation & "\" & ValidateString(UCase(sFNameText)) & " Path " & iPath & " Detail" & sMilesVersion)
+680:            objmilestones.Close()
+690:            objmilestones = CreateObject("Milestones")
+700:        Next
+710:    End If
 
-        '   The chart: the paths one after another, each row joined to the row before it, the
-        '   in-progress predecessor to its path's first row, and each path to the lower paths it
-        '   leaves and joins
-670:    Call StatBar("Creating Critical Path Chart")
-680:    objmilestones.Template(sTemplateLocation & "\" & sCurTemplate & ".MTP")
-690:    Call GetTemplateFields()
-700:    For iPath = 1 To iNumPaths
-710:        For iRow = 1 To iCounts(iPath)
-720:            Call Put_Path_Row(iStartRow(iPath) + iRow, aPaths(iPath), iRow, sFloats(iPath))
-730:        Next
-740:        For iRow = 2 To iPathRows(iPath)
-750:            If aPaths(iPath)(iRow, 13) <> "" Then Call Connect_Rows(aPaths(iPath), iRow - 1, iStartRow(iPath) + iRow - 1, aPaths(iPath), iRow, iStartRow(iPath) + iRow)
-760:        Next
-770:        If iCounts(iPath) > iPathRows(iPath) Then Call Connect_Rows(aPaths(iPath), iCounts(iPath), iStartRow(iPath) + iCounts(iPath), aPaths(iPath), 1, iStartRow(iPath) + 1)
-780:    Next
-790:    If iNumPaths > 1 Then Call Connect_Path(iP2BegConn, sPrePath2ConnPath, iP2EndConn, sPath2ConnPath, 2, iPathRows, iStartRow)
-800:    If iNumPaths > 2 Then Call Connect_Path(iP3BegConn, sPrePath3ConnPath, iP3EndConn, sPath3ConnPath, 3, iPathRows, iStartRow)
-810:    If iNumPaths > 3 Then Call Connect_Path(iP4BegConn, sPrePath4ConnPath, iP4EndConn, sPath4ConnPath, 4, iPathRows, iStartRow)
-820:    If iNumPaths > 4 Then Call Connect_Path(iP5BegConn, sPrePath5ConnPath, iP5EndConn, sPath5ConnPath, 5, iPathRows, iStartRow)
-830:    objmilestones.PutDateLine(dMSIDTargetDate, "Target")
-840:    If IsDate(dMSIDContractDate) Then objmilestones.PutDateLine(dMSIDContractDate, sContractText)
-850:    objmilestones.SetTitle1("CRITICAL PATHS TO " & UCase(sMSID))
-860:    objmilestones.SetTitle2(sMSIDName)
-870:    iLinesPerPage = MAXLINESPERPAGE
-880:    If IsNumeric(WorkingProfile.txtLinesPerPage) AndAlso CInt(WorkingProfile.txtLinesPerPage) > 0 Then iLinesPerPage = CInt(WorkingProfile.txtLinesPerPage)
-890:    objmilestones.SetLinesPerPage(iLinesPerPage)
-900:    objmilestones.SetAutoVertical(bAutoVert)
-910:    objmilestones.Save(sSaveLocation & "\" & ValidateString(UCase(sFNameText)) & sMilesVersion)
-920:    bChartSuccess = True
+        '   The chart: the paths one after another, each row joined to the row before it and each
+        '   path to the lower paths it leaves and joins
+720:    Call StatBar("Creating Critical Path Chart")
+730:    objmilestones.Template(sTemplateLocation & "\" & sCurTemplate & ".MTP")
+740:    Call GetTemplateFields()
+750:    For iPath = 1 To iNumPaths
+760:        For iRow = 1 To iCounts(iPath)
+770:            Call Put_Path_Row(iStartRow(iPath) + iRow, aPaths(iPath), iRow, sFloats(iPath))
+780:        Next
+790:        For iRow = 2 To iCounts(iPath)
+800:            If aPaths(iPath)(iRow, 13) <> "" Then Call Connect_Rows(aPaths(iPath), iRow - 1, iStartRow(iPath) + iRow - 1, aPaths(iPath), iRow, iStartRow(iPath) + iRow)
+810:        Next
+820:    Next
+830:    If iNumPaths > 1 Then Call Connect_Path(iP2BegConn, sPrePath2ConnPath, iP2EndConn, sPath2ConnPath, 2, iIPRows(2) + 1, iCounts(2), iStartRow)
+840:    If iNumPaths > 2 Then Call Connect_Path(iP3BegConn, sPrePath3ConnPath, iP3EndConn, sPath3ConnPath, 3, iIPRows(3) + 1, iCounts(3), iStartRow)
+850:    If iNumPaths > 3 Then Call Connect_Path(iP4BegConn, sPrePath4ConnPath, iP4EndConn, sPath4ConnPath, 4, iIPRows(4) + 1, iCounts(4), iStartRow)
+860:    If iNumPaths > 4 Then Call Connect_Path(iP5BegConn, sPrePath5ConnPath, iP5EndConn, sPath5ConnPath, 5, iIPRows(5) + 1, iCounts(5), iStartRow)
+880:    objmilestones.PutDateLine(dMSIDTargetDate, "Target")
+890:    If IsDate(dMSIDContractDate) Then objmilestones.PutDateLine(dMSIDContractDate, sContractText)
+900:    objmilestones.SetTitle1("CRITICAL PATHS TO " & UCase(sMSID))
+910:    objmilestones.SetTitle2(sMSIDName)
+920:    iLinesPerPage = MAXLINESPERPAGE
+930:    If IsNumeric(WorkingProfile.txtLinesPerPage) AndAlso CInt(WorkingProfile.txtLinesPerPage) > 0 Then iLinesPerPage = CInt(WorkingProfile.txtLinesPerPage)
+940:    objmilestones.SetLinesPerPage(iLinesPerPage)
+950:    objmilestones.SetAutoVertical(bAutoVert)
+960:    objmilestones.Save(sSaveLocation & "\" & ValidateString(UCase(sFNameText)) & sMilesVersion)
+970:    bChartSuccess = True
 
-930:    On Error GoTo 0
-940:    Exit Sub
+980:    On Error GoTo 0
+990:    Exit Sub
 errHandler:
-950:    Call ShowError(Erl(), Err.Number & "-" & Err.Description, "Create_Charts", "Module Main", "")
+1000:   Call ShowError(Erl(), Err.Number & "-" & Err.Description, "Create_Charts", "Module Main", "")
     End Sub
 
     ''' <summary>
-    ''' Writes the task into row iRow of a path array, in the columns Find_Pred_IP writes. Column 13
-    ''' holds the link type from the row before, "" when that row is not a predecessor.
+    ''' Writes the task into row iRow of a path array, in the columns Find_Pred_IP writes, with the
+    ''' dates kept as dates for CreateMasterDescriptions to format. Column 13 holds the link type
+    ''' from the row before, "" when that row is not a predecessor.
     ''' </summary>
     Private Sub Set_Path_Row(ByVal aPath As Object, ByVal iRow As Integer, ByVal iPath As Integer, ByVal oTask As Object)
         Dim aPred As Object
         Dim iPred As Integer
 
         aPath(iRow, 0) = Field_Text(oTask, sDtlPathCol2Field)
-        aPath(iRow, 1) = Format(oTask.Start, "M/d/yyyy")
-        aPath(iRow, 2) = Format(oTask.Finish, "M/d/yyyy")
+        aPath(iRow, 1) = CDate(oTask.Start).Date
+        aPath(iRow, 2) = CDate(oTask.Finish).Date
         aPath(iRow, 3) = Get_Description(oTask)
         aPath(iRow, 4) = ""
         aPath(iRow, 6) = oTask.ID
         aPath(iRow, 7) = Field_Text(oTask, sDtlPathCol1Field)
         aPath(iRow, 8) = objProject.DurationFormat(oTask.Duration, iDurationUnit)
-        aPath(iRow, 9) = Format(oTask.LateFinish, "M/d/yyyy")
+        aPath(iRow, 9) = CDate(oTask.LateFinish).Date
         aPath(iRow, 10) = oTask.UniqueIDSuccessors
         aPath(iRow, 11) = oTask.UniqueIDPredecessors
         aPath(iRow, 12) = CStr(iPath)
@@ -255,18 +259,17 @@ errHandler:
     End Sub
 
     ''' <summary>
-    ''' Connects path iPath to the lower path's row it leaves (task ID iBegConn) and the one it
-    ''' joins (task ID iEndConn), as parseForPath found them.
+    ''' Connects path iPath, its tasks in rows iFirst to iLast, to the lower path's row it leaves
+    ''' (task ID iBegConn) and the one it joins (task ID iEndConn), as parseForPath found them.
     ''' </summary>
-    Private Sub Connect_Path(ByVal iBegConn As Integer, ByVal sBegPath As String, ByVal iEndConn As Integer, ByVal sEndPath As String, ByVal iPath As Integer, ByVal iPathRows() As Integer, ByVal iStartRow() As Integer)
+    Private Sub Connect_Path(ByVal iBegConn As Integer, ByVal sBegPath As String, ByVal iEndConn As Integer, ByVal sEndPath As String, ByVal iPath As Integer, ByVal iFirst As Integer, ByVal iLast As Integer, ByVal iStartRow() As Integer)
         Dim aPath As Object = If(iPath = 5, P5Array, GetArray("Path " & iPath))
         Dim iRow As Integer
 
-        If iPathRows(iPath) = 0 Then Exit Sub
         iRow = Path_Row_Of(GetArray(sBegPath), iBegConn)
-        If iBegConn > 0 And iRow > 0 Then Call Connect_Rows(GetArray(sBegPath), iRow, iStartRow(CInt(Right(sBegPath, 1))) + iRow, aPath, 1, iStartRow(iPath) + 1)
+        If iRow > 0 Then Call Connect_Rows(GetArray(sBegPath), iRow, iStartRow(CInt(Right(sBegPath, 1))) + iRow, aPath, iFirst, iStartRow(iPath) + iFirst)
         iRow = Path_Row_Of(GetArray(sEndPath), iEndConn)
-        If iEndConn > 0 And iRow > 0 Then Call Connect_Rows(aPath, iPathRows(iPath), iStartRow(iPath) + iPathRows(iPath), GetArray(sEndPath), iRow, iStartRow(CInt(Right(sEndPath, 1))) + iRow)
+        If iRow > 0 Then Call Connect_Rows(aPath, iLast, iStartRow(iPath) + iLast, GetArray(sEndPath), iRow, iStartRow(CInt(Right(sEndPath, 1))) + iRow)
     End Sub
 
     Private Function Path_Row_Of(ByVal aPath As Object, ByVal iID As Integer) As Integer

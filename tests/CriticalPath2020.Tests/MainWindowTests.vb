@@ -19,4 +19,26 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LoadSaysWhatStopsARun()
+        Using oHost As New TestHost
+            oHost.SetRunProfile()
+            objProject.ViewApply("Resource Sheet")
+            Dim frm = oHost.ShowMain()
+            Assert.Equal({"A Task based view must be applied/selected in order for this tool to run",
+                          "Milestones Professional was not detected. Milestones Professional must be installed to create charts."}, oHost.Messages)
+            Assert.False(frm.btnRun.Enabled)
+            frm.Close()
+
+            ' A Milestones without a chart file type is too old.
+            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Classes\Milestones").Close()
+            objProject.ViewApply("Gantt Chart")
+            frm = oHost.ShowMain()
+            Assert.Equal("Milestones Professional vesrion 2008 or later is required.", oHost.Messages.Last())
+            frm.btnRun.PerformClick()
+            Assert.Equal("Milestones Professional version 2008 or later is required.", oHost.Messages.Last())
+            frm.Close()
+        End Using
+    End Sub
+
 End Class

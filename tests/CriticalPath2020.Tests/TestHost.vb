@@ -37,6 +37,7 @@ Public Class TestHost
         objmilestones = Nothing
         RegistryManip.CheckForPastProfs()
         WorkingProfile.ProfileName = "Default Profile"
+        Main.GetValues()
         Watcher.Start()
     End Sub
 
@@ -80,6 +81,7 @@ Public Class TestHost
     Public Sub SetProfile(ByVal sName As String, ByVal sValue As String)
         RegistryManip.SaveRegSetting("Profiles\" & WorkingProfile.ProfileName, sName, sValue)
         WorkingProfile.ProfileName = WorkingProfile.ProfileName
+        Main.GetValues()
     End Sub
 
     ''' <summary>Runs the action on a form of type T when it opens.</summary>
