@@ -570,7 +570,7 @@ L0:
         Dim writer As StreamWriter
         Dim sWriteData As String
         Dim i As Integer
-50:     Dim sCuProf As String = ClearInvalChars(cbProfile.Text, "^")
+50:     Dim sCuProf As String = ClearInvalChars(sCurrentProf, "^")
 
 60:     On Error Resume Next
         ' Delete the File for the current profile name

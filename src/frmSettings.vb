@@ -616,6 +616,8 @@ ErrHandler:
             ' If "Default Profile" is not in the list, FindStringExact gives -1 and nothing is
             ' selected.
             cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
+            ' The profile now in use is the one loaded at the next start, not the deleted one.
+            WorkingProfile.MakeDefault()
         End If
 
     End Sub

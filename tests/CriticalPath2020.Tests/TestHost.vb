@@ -103,7 +103,14 @@ Public Class TestHost
                 f.DialogResult = DialogResult.OK
             Else
                 FormsShown.Add(f.GetType().Name)
-                If Handlers.ContainsKey(f.GetType()) Then Handlers(f.GetType())(f)
+                ' A handler runs from the form's own message loop, where the timer ticks again, so
+                ' the dialogs it raises are answered too. An error dialog no test waits for is closed.
+                Dim oForm = f
+                If Handlers.ContainsKey(f.GetType()) Then
+                    f.BeginInvoke(Sub() Handlers(oForm.GetType())(oForm))
+                ElseIf TypeOf f Is frmError Then
+                    f.Close()
+                End If
             End If
         Next
     End Sub
