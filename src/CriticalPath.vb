@@ -15,6 +15,7 @@ Public Class CriticalPath
         End If
         RegistryManip.CheckForPastProfs()
         frmSplash.ShowDialog()
+        frmSplash.Dispose()
         ' The reference is released and cleared, so the next Show attaches again.
         If objProject IsNot Nothing Then
             Runtime.InteropServices.Marshal.ReleaseComObject(objProject)

@@ -166,14 +166,14 @@ errHandler:
 
             ' Is it a 'start to start' relationship
             ' This means straight up in the GMS format
-70:         If InStr(sRelTypeArray(iCounter), sFind & "SS") > 0 Then  ' e.g 124SS125
+70:         If InStr(sRelTypeArray(iCounter), sFind & "SS") = 1 Then  ' e.g 124SS125
 80:             getRelTypeConn = "1,1"
 90:             Exit For
 
                 ' Is it a 'finish to finish' relationship
                 ' This means drawing a slash between the two
 
-            ElseIf InStr(sRelTypeArray(iCounter), sFind & "FF") > 0 Then
+            ElseIf InStr(sRelTypeArray(iCounter), sFind & "FF") = 1 Then
 110:            getRelTypeConn = iPrevRowSymCnt & "," & iCurrRowSymCnt
 120:            Exit For
 
@@ -181,7 +181,7 @@ errHandler:
                 ' This is the straight across that actually ends beside its predecessor.
                 ' We represent it with an arrow going across, and another from the end up to the predecessor - to give the idea of starting where the successor ends
 
-            ElseIf InStr(sRelTypeArray(iCounter), sFind & "SF") > 0 Then
+            ElseIf InStr(sRelTypeArray(iCounter), sFind & "SF") = 1 Then
 140:            getRelTypeConn = "1," & iCurrRowSymCnt
 150:            Exit For
 
@@ -190,7 +190,7 @@ errHandler:
                 ' We represent it with an arrow going across from the finish of the predecessor, directly into the successor. If the predecessor starts earlier than the predecessor,
                 ' the range check in the GMS runs to the right.
 
-            ElseIf sFind = sRelTypeArray(iCounter) Or InStr(sRelTypeArray(iCounter), sFind & "FS") > 0 Then
+            ElseIf sFind = sRelTypeArray(iCounter) Or InStr(sRelTypeArray(iCounter), sFind & "FS") = 1 Then
 170:            getRelTypeConn = iPrevRowSymCnt & ",1"
 180:            Exit For
 190:        End If

@@ -128,7 +128,8 @@ Public Class ProfileData
         mvarProfileName = NewName
         ' If a key with this name already exists it is opened rather than replaced, and Save then
         ' overwrites its values.
-        ProfListKey.CreateSubKey(NewName)
+        ProfListKey.CreateSubKey(NewName).Close()
+        ProfListKey.Close()
         RegistryManip.SaveRegSetting("Options", "DefaultProfile", NewName)
 
         ' With SaveNow False only the key is created and made the default. The in-memory settings
@@ -152,12 +153,14 @@ Public Class ProfileData
         If ProfileName <> "Default Profile" Then
             RegistryManip.DeleteRegProfile(ProfileName)
             ProfileListKey.DeleteValue("DefaultProfile")
+            ProfileListKey.Close()
             ' Assigning the property reloads every setting from the default profile, replacing the
             ' values of the profile just deleted.
             ProfileName = "Default Profile"
             MakeDefault()
             Return "Profile Deleted"
         Else
+            ProfileListKey.Close()
             Return "You cannot delete the default profile"
         End If
     End Function
@@ -187,6 +190,7 @@ Public Class ProfileData
     Public Sub RetrieveReportOptions()
         mvarcbTemplate = RegistryManip.GetRegSetting(sCurrProfKey, "cbTemplate", "")
         mvarcbEventType = RegistryManip.GetRegSetting(sCurrProfKey, "cbEventType", "Settings Default")
+        mvarcbLists = RegistryManip.GetRegSetting(sCurrProfKey, "cbList", "")
     End Sub
 
     Public Sub RetrieveSettings()
@@ -220,7 +224,7 @@ Public Class ProfileData
         ' Profiles that hold only a field name are converted to a Project field constant, which is
         ' written back and then read below. Without an open project nothing is written, and the ID
         ' reads as 0.
-        If cbAppendFieldID = 0 And cbAppendField <> "" Then
+        If RegistryManip.GetRegSetting(sCurrProfKey, "cbAppendFieldID", "0") = "0" And cbAppendField <> "" Then
             ' Upgrade appropriate fields to Field IDs instead of field names
             If objProject IsNot Nothing Then
                 RegistryManip.SaveRegSetting(sCurrProfKey, "cbAppendFieldID", CLng(objProject.FieldNameToFieldConstant(cbAppendField, 0)))
@@ -232,7 +236,7 @@ Public Class ProfileData
         mvarcbContractField = RegistryManip.GetRegSetting(sCurrProfKey, "cbContractField", "")
 
         ' "User Defined Date" is never converted, so its ID stays 0.
-        If cbContractFieldID = 0 And cbContractField <> "" And cbContractField <> "User Defined Date" Then
+        If RegistryManip.GetRegSetting(sCurrProfKey, "cbContractFieldID", "0") = "0" And cbContractField <> "" And cbContractField <> "User Defined Date" Then
             ' Upgrade appropriate fields to Field IDs instead of field names
             If objProject IsNot Nothing Then
                 RegistryManip.SaveRegSetting(sCurrProfKey, "cbContractFieldID", CLng(objProject.FieldNameToFieldConstant(cbContractField, 0)))
@@ -240,7 +244,7 @@ Public Class ProfileData
         End If
         mvarcbContractFieldID = RegistryManip.GetRegSetting(sCurrProfKey, "cbContractFieldID", "0")
 
-        If cbDescPrependFieldID = 0 And cbDescPrependField <> "" Then
+        If RegistryManip.GetRegSetting(sCurrProfKey, "cbDescPrependFieldID", "0") = "0" And cbDescPrependField <> "" Then
             ' Upgrade appropriate fields to Field IDs instead of field names
             If objProject IsNot Nothing Then
                 RegistryManip.SaveRegSetting(sCurrProfKey, "cbDescPrependFieldID", CLng(objProject.FieldNameToFieldConstant(cbDescPrependField, 0)))

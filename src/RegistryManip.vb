@@ -59,7 +59,7 @@ Module RegistryManip
                 rk2next = rk2.OpenSubKey(sSubKeyName)
                 ' CreateSubKey leaves an existing profile in place. Values of the same name are
                 ' then overwritten, and other values are kept.
-                rk1.CreateSubKey(sSubKeyName)
+                rk1.CreateSubKey(sSubKeyName).Close()
                 rk1next = rk1.OpenSubKey(sSubKeyName, True)
 
                 For Each SettingName In rk2next.GetValueNames()
@@ -101,6 +101,8 @@ Module RegistryManip
         End If
 
         'STEP 3: Copy the options!
+        rk1.Close()
+        If rk2 IsNot Nothing Then rk2.Close()
         rk1 = Registry.CurrentUser.OpenSubKey("Software\OBTEREL\CriticalPath2020\Options", True)
         rk2 = Registry.CurrentUser.OpenSubKey(sOptKeyPath & "Options")
         If rk2 IsNot Nothing Then
@@ -141,6 +143,7 @@ Module RegistryManip
 
         If Not rk1 Is Nothing Then
             sRes = rk1.GetValue(sSettingName)
+            rk1.Close()
             ' A missing value and a stored empty string both return sNotFound.
             If sRes = "" Then
                 GetRegSetting = sNotFound

@@ -120,7 +120,7 @@ L0:
 
     ''' <summary>
     ''' With no argument this restores "All Tasks", so the user and the next check see an unfiltered
-    ''' view.
+    ''' view. A filter that cannot be applied closes the form and ends the run with the error.
     ''' </summary>
     Private Sub SafeFilter(Optional ByVal sFilterName As String = "All Tasks")
         Try
@@ -135,6 +135,7 @@ L0:
         Catch ex As Exception
             MsgBox("The utility failed to focus a task based view to filter your Project file, and is unable to continue. Please set the top pane of your project as a task based view and try again.", MsgBoxStyle.Critical, sApp)
             Me.Close()
+            Throw
         End Try
     End Sub
 

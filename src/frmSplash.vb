@@ -8,7 +8,7 @@ Public Class frmSplash
         'Get the application name to be latet used
         sAppEXEName = My.Application.Info.AssemblyName.ToLower
 
-        lblVersion.Text = "Version " + My.Application.Info.Version.Major.ToString + "." + My.Application.Info.Version.Minor.ToString + "." + My.Application.Info.Version.Revision.ToString
+        lblVersion.Text = "Version " + My.Application.Info.Version.Major.ToString + "." + My.Application.Info.Version.Minor.ToString + "." + My.Application.Info.Version.Build.ToString
         lblCopyright.Text = "© " & Now.Year & " OBTEREL - All Rights Reserved."
 
         bSplashLoaded = False
