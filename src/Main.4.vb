@@ -26,8 +26,8 @@ Partial Module Main
         ' kept as the link type.
         For iPred = 1 To iParseCount
             ' Find moves the active cell onto the matching task, and every ActiveCell.Task read
-            ' below depends on that move.
-            objProject.Find("Unique ID", "equals", aPred(iPred, 0), True, False)
+            ' below depends on that move, so a predecessor it does not find is passed over.
+            If Not objProject.Find("Unique ID", "equals", aPred(iPred, 0), True, False) Then Continue For
             objProject.SelectTaskField(0, sEmptyField)
 
             ' IsDate is false for the non-date value Project gives an unset actual date, so only
@@ -114,7 +114,7 @@ Partial Module Main
                     If sProgressType <> "Status Date" Then
                         ' A value from 0 to 100 is kept as read; one outside that range, such as
                         ' 150 or -5, is stored as 0.
-                        If IsNumeric(sProgVal) And sProgVal >= 0 And sProgVal <= 100 Then
+                        If IsNumeric(sProgVal) AndAlso sProgVal >= 0 AndAlso sProgVal <= 100 Then
                             P1Array(Parray1Count, 17) = sProgVal
                         Else
                             P1Array(Parray1Count, 17) = 0
@@ -164,7 +164,7 @@ Partial Module Main
                     End If
                     P2Array(Parray2Count, 17) = ""          ' % Complete or null
                     If sProgressType <> "Status Date" Then
-                        If IsNumeric(sProgVal) And sProgVal >= 0 And sProgVal <= 100 Then
+                        If IsNumeric(sProgVal) AndAlso sProgVal >= 0 AndAlso sProgVal <= 100 Then
                             P2Array(Parray2Count, 17) = sProgVal
                         Else
                             P2Array(Parray2Count, 17) = 0
@@ -212,7 +212,7 @@ Partial Module Main
                     End If
                     P3Array(Parray3Count, 17) = ""          ' % Complete or null
                     If sProgressType <> "Status Date" Then
-                        If IsNumeric(sProgVal) And sProgVal >= 0 And sProgVal <= 100 Then
+                        If IsNumeric(sProgVal) AndAlso sProgVal >= 0 AndAlso sProgVal <= 100 Then
                             P3Array(Parray3Count, 17) = sProgVal
                         Else
                             P3Array(Parray3Count, 17) = 0
@@ -260,7 +260,7 @@ Partial Module Main
                     End If
                     P4Array(Parray4Count, 17) = ""          ' % Complete or null
                     If sProgressType <> "Status Date" Then
-                        If IsNumeric(sProgVal) And sProgVal >= 0 And sProgVal <= 100 Then
+                        If IsNumeric(sProgVal) AndAlso sProgVal >= 0 AndAlso sProgVal <= 100 Then
                             P4Array(Parray4Count, 17) = sProgVal
                         Else
                             P4Array(Parray4Count, 17) = 0
@@ -308,7 +308,7 @@ Partial Module Main
                     End If
                     P5Array(Parray5Count, 17) = ""          ' % Complete or null
                     If sProgressType <> "Status Date" Then
-                        If IsNumeric(sProgVal) And sProgVal >= 0 And sProgVal <= 100 Then
+                        If IsNumeric(sProgVal) AndAlso sProgVal >= 0 AndAlso sProgVal <= 100 Then
                             P5Array(Parray5Count, 17) = sProgVal
                         Else
                             P5Array(Parray5Count, 17) = 0

@@ -2,7 +2,7 @@ Partial Module Main
 
 
 
-    Public Sub set_Path_Text(ByVal sPathNum As String)
+    Public Sub set_Path_Text(ByRef sPathNum As String)
 
         objProject.SelectTaskField(0, sEmptyField)
         sPathNum = objProject.ActiveCell.Text
@@ -269,7 +269,7 @@ exit_it:
     ''' vDeadlines, setting each to NA. Rows start at 1. A number field counts as a major event when
     ''' it is nonzero, and any other field when it is above blank. When nothing matches, the array
     ''' is set to vbNull (the constant 1), not Nothing. A manually scheduled task sets
-    ''' bFailedToRelease, but processing carries on.
+    ''' bFailedToRelease for this run, but processing carries on.
     ''' </summary>
     Public Sub Release_Milestone()
 10:     Dim iCtr As Integer
@@ -281,6 +281,7 @@ exit_it:
 70:     On Error GoTo PROC_ERR
 
 80:     blnFlagErr = False
+85:     bFailedToRelease = False
         'Go through the selected tasks, and if the IDF is not NA,
         'save the takss that are milestones.
 90:     objProject.Sort("Unique ID", , , , , , False)

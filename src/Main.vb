@@ -123,7 +123,8 @@ Partial Module Main
 300:    Call StatBar("Releasing Major Events")
 310:    objProject.Calculation = MSProject.PjCalculation.pjManual
 320:    Call Release_Milestone()
-330:    If bFailedToRelease = True Then GoTo EndProgram
+        ' A manually scheduled event is reported, but the other milestones are released all the same.
+330:    If bFailedToRelease = True Then bMilestonesReleased = True : GoTo NoPaths
 360:    bMilestonesReleased = True
 
         'Time to shrink the gap to the starting point to make the longest path
@@ -166,7 +167,7 @@ Partial Module Main
 
 670:    If AreThereRecords() = False Then
 680:        Call ShowMessage("No Critical Path Found for [" & sMSID & "]")
-690:        GoTo EndProgram
+690:        GoTo NoPaths
         End If
 710:    objProject.SelectSheet()
 720:    If objProject.ActiveSelection.Tasks.Count > 1 Then
@@ -197,12 +198,13 @@ Partial Module Main
 880:        Call ShowMessage("No Critical Path Found for [" & sMSID & "]")
         End If
 
-' Also reached from the error handler and from an invalid target date. Milestones are restored
-' only when their release finished, and the dummy task is deleted only when one exists, so this
-' block is safe to enter at any stage.
+' Also reached from the error handler, from an invalid target date, from a failed release and when
+' no path is found. The event's constraint type and the milestones are put back only once the
+' release ran, as nothing changes them before, and the dummy task is deleted only when one
+' exists, so this block is safe to enter at any stage.
 NoPaths:
 910:    Call StatBar("Restoring Major Events")
-920:    evtTask.ConstraintType = iConstraintType
+920:    If bMilestonesReleased = True Then evtTask.ConstraintType = iConstraintType
 930:    If IsDate(sConstraintDate) = True Then
             ' The saved date is reapplied only when it parsed as a date, so a constraint that had
             ' none stays without one. Formatting as M/d/yyyy drops any time of day.

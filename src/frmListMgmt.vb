@@ -89,10 +89,12 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Close raises FormClosing, which runs CloseProcess again.
+    ''' Close raises FormClosing, which runs CloseProcess again; bCloseBlankNoSave keeps it from
+    ''' asking a second time.
     ''' </summary>
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
         CloseProcess()
+        bCloseBlankNoSave = True
         Me.Close()
     End Sub
 
@@ -314,7 +316,7 @@ L0:
 100:    ldLists = GatherListData(sConfigPath & Replace(LIST_FILE, "[PROFILE]", ClearInvalChars(cbProfile.Text, "^")))
 110:    LoadFilterData()
 
-120:    Dim sLastListUsed As String = GetSetting("CriticalPath2020", "Profiles\" & WorkingProfile.ProfileName, "LastListSelected", "")
+120:    Dim sLastListUsed As String = GetSetting("CriticalPath2020", "Profiles\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", "")
 130:    If sLastListUsed <> "" Then
             Dim i As Integer
 140:        For i = LBound(ldLists) To UBound(ldLists)
@@ -377,7 +379,7 @@ L0:
 180:    CoreItem = New ListViewItem(arBuildData)
 190:    lvUIDDisplay.Items.Add(CoreItem)
         ' Check if we're already in the list Value before adding this UID to it
-200:    If InStr(ldLists(iCurrentList).Value, sUID) = 0 Then ldLists(iCurrentList).Value = ldLists(iCurrentList).Value & "," & sUID
+200:    If InStr("," & ldLists(iCurrentList).Value & ",", "," & sUID & ",") = 0 Then ldLists(iCurrentList).Value = ldLists(iCurrentList).Value & "," & sUID
 210:    On Error GoTo 0
 220:    Exit Sub
 L0:
@@ -860,6 +862,9 @@ L0:
         e.Graphics.FillRectangle(sBrush, e.Bounds)
         e.Graphics.DrawRectangle(pPen, rRect)
         e.DrawText(TextFormatFlags.VerticalCenter)
+        pPen.Dispose()
+        sBrush2.Dispose()
+        sBrush.Dispose()
 
     End Sub
     ''' <summary>

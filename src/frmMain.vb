@@ -126,6 +126,7 @@ Public Class frmMain
         Dim iTempID As Integer
         Dim sCheckMessage As String
         Dim bNewEval As Boolean
+        Dim bDisplaySet As Boolean
 
         ' Run stays disabled while processing, and every exit path enables it again.
         btnRun.Enabled = False
@@ -160,7 +161,7 @@ Public Class frmMain
         WorkingProfile.SaveReportOptions()
 
         'are settings valid?
-        If Not (IO.Directory.Exists(sTemplateLocation) Or IO.File.Exists(sTemplateLocation & "\CriticalPathDesc.MTP")) Then
+        If Not (IO.Directory.Exists(sTemplateLocation) And IO.File.Exists(sTemplateLocation & "\CriticalPathDesc.MTP")) Then
             ShowMessage("Settings Invalid. The Milestones Professional Template location entered is not valid or does not contain the necessary template files required")
             StatBar("")
             btnRun.Enabled = True
@@ -188,7 +189,7 @@ Public Class frmMain
                 btnRun.Enabled = True
                 Exit Sub
             Else
-                txtUDTargetDate.Text = Format(CDate(txtUDTargetDate.Text), "M/d/yyyy")
+                txtUDTargetDate.Text = Format(CDate(txtUDTargetDate.Text), "Short Date")
                 sUserDefinedTargetDate = txtUDTargetDate.Text
             End If
         End If
@@ -200,7 +201,7 @@ Public Class frmMain
                 btnRun.Enabled = True
                 Exit Sub
             Else
-                txtUDContractDate.Text = Format(CDate(txtUDContractDate.Text), "M/d/yyyy")
+                txtUDContractDate.Text = Format(CDate(txtUDContractDate.Text), "Short Date")
                 sUserDefinedContractDate = txtUDContractDate.Text
             End If
         End If
@@ -274,7 +275,7 @@ Public Class frmMain
         Call Do_OutlineShowAllTasks()
 
         sTableName = objProject.ActiveProject.CurrentTable
-        SaveSetting("CriticalPath2020", "Profiles" & "\" & WorkingProfile.ProfileName, "LastListSelected", cbLists.Text)
+        SaveSetting("CriticalPath2020", "Profiles" & "\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", cbLists.Text)
 
 
         If cbLists.Text <> "" And cbLists.Text <> "Not Applicable" Then
@@ -466,9 +467,9 @@ Public Class frmMain
             ' earlier.
             iNumPaths = CInt(cbPaths.Text)
 
-            ' Display settings are changed once, before the first item. They are restored once
-            ' after the loop or on any early exit.
-            If p = LBound(sTempTask) Then setDisplayAndSetControls()
+            ' Display settings are changed once, before the first item that passes its checks. They
+            ' are restored once after the loop or on any early exit.
+            If Not bDisplaySet Then setDisplayAndSetControls() : bDisplaySet = True
             Gather_Path_Info(True)
 
 
@@ -732,6 +733,7 @@ Err_HndlR:
                     sMilesVersion = strSubKey.ToLower
             End Select
         Next
+        regKey.Close()
         ' An application key found without any of the listed extension keys is reported as too
         ' old.
         If isMilesProInstalled = True And sMilesVersion = "NA" Then isMilesProInstalled = False : sMilesVersion = "TOO OLD"

@@ -296,10 +296,11 @@ Public Class frmSettings
 1090:   Me.Cursor = Me.DefaultCursor
 1100:   Exit Sub
 ' bFromSettingsLoad is reset here too, so the duplicate-field check works again after a failed
-' load.
+' load, and the boxes, layout and cursor are put back from 960 on.
 ErrHandler:
 1110:   ShowError(Erl(), Err.Number & "-" & Err.Description, "Form_Load", "Form frmSettings", "")
 1120:   bFromSettingsLoad = False
+1130:   Resume 960
     End Sub
 
     ''' <summary>
@@ -420,7 +421,7 @@ ErrHandler:
 190:    cbProfile.Items.Add(strInput)
 200:    cbProfile.SelectedIndex = cbProfile.Items.Count - 1
 210:    RegistryManip.DeleteRegProfile(sOldName)
-220:
+220:    regList.Close()
 230:    Exit Sub
 ErrHandler:
 240:    ShowError(Erl(), Err.Number & "-" & Err.Description, "btnSaveSettings_Click", "Form frmSettings", "")
@@ -440,7 +441,7 @@ ErrHandler:
 20:     bFail = False
 30:     On Error GoTo ErrHandler
 40:     WorkingProfile.ProfileName = cbProfile.Text
-50:     If Directory.Exists(txtTemplateLoc.Text) And File.Exists(txtTemplateLoc.Text & "\CriticalPathDesc.MTP") Then
+50:     If Directory.Exists(txtTemplateLoc.Text) And File.Exists(txtTemplateLoc.Text & "\CriticalPathDesc.MTP") And File.Exists(txtTemplateLoc.Text & "\CriticalPathItemDesc.MTP") Then
 60:         WorkingProfile.txtTemplateLocation = txtTemplateLoc.Text
 70:     Else
 80:         ShowMessage("The Milestones Professional Template location entered is not valid or does not contain the necessary supporting template files (CriticalPathDesc.MTP and CriticalPathItemDesc.MTP)")
@@ -574,22 +575,22 @@ ErrHandler:
     End Sub
 
     ''' <summary>
-    ''' Text that parses as a date is rewritten in M/d/yyyy form when focus leaves. Other text is
-    ''' left as typed.
+    ''' Text that parses as a date is rewritten in the system's short date form when focus leaves.
+    ''' Other text is left as typed.
     ''' </summary>
     Private Sub txtContractText_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtContractText.LostFocus
         If txtContractText.Text <> "" And IsDate(txtContractText.Text) Then
-            txtContractText.Text = Format(CDate(txtContractText.Text), "M/d/yyyy")
+            txtContractText.Text = Format(CDate(txtContractText.Text), "Short Date")
         End If
     End Sub
 
     ''' <summary>
-    ''' A date is normalised to M/d/yyyy on leaving the box; text that is not a date is left for the
-    ''' save check to reject.
+    ''' A date is normalised to the system's short date form, the one CDate reads back, on leaving
+    ''' the box; text that is not a date is left for the save check to reject.
     ''' </summary>
     Private Sub txtTargetDate_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTargetDate.LostFocus
         If txtTargetDate.Text <> "" And IsDate(txtTargetDate.Text) Then
-            txtTargetDate.Text = Format(CDate(txtTargetDate.Text), "M/d/yyyy")
+            txtTargetDate.Text = Format(CDate(txtTargetDate.Text), "Short Date")
         End If
     End Sub
     ''' <summary>

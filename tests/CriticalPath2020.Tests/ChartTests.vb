@@ -75,21 +75,44 @@ Public Class ChartTests
     End Sub
 
     <Fact>
+    Public Sub ProgressThatIsNoNumberIsChartedAsNone()
+        Using oHost As New TestHost
+            oHost.SetRunProfile()
+            oHost.SetProfile("cbProgressType", "Text5")
+            oHost.SetProfile("ckPercCompText", "True")
+            oHost.InstallMilestones()
+            objProject.ActiveProject.Tasks.UniqueID(9).SetField(objProject.FieldNameToFieldConstant("Text5"), "half")
+            objProject.ActiveProject.Tasks.UniqueID(2).SetField(objProject.FieldNameToFieldConstant("Text5"), "40")
+            Dim frm = oHost.ShowMain()
+            frm.txtMilestoneID.Text = "EV-1"
+            frm.btnRun.PerformClick()
+
+            Assert.Equal({"Permit approval (0%)", "Pour foundation (40%)", "Erect frame (0%)"}, Rows(Chart(oHost, "EV-1.mlj"), 6).Take(3))
+            Assert.Empty(oHost.FormsShown.Where(Function(s) s = "frmError"))
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RunAUidListChartsEachItem()
         Using oHost As New TestHost
             oHost.SetRunProfile()
             oHost.InstallMilestones()
             Directory.CreateDirectory(Path.Combine(oHost.Folder, "OBTEREL Tools", "CP Lists"))
-            File.WriteAllText(Path.Combine(oHost.Folder, "OBTEREL Tools", "CP Lists", "CP_List_Default Profile.txt"), "Weekly|UID|6,8")
+            File.WriteAllText(Path.Combine(oHost.Folder, "OBTEREL Tools", "CP Lists", "CP_List_Default Profile.txt"), "Weekly|UID|1,6,8")
             SaveSetting("CriticalPath2020", "Profiles\Default Profile", "LastListSelected", "Weekly")
             Dim frm = oHost.ShowMain()
             Assert.Equal("Weekly", frm.cbLists.Text)
             Assert.False(frm.txtMilestoneID.Enabled)
+            objProject.ViewApply("Task Sheet")
             frm.btnRun.PerformClick()
 
-            Assert.Equal({"Process complete! Please check your save location to see the charts produced."}, oHost.Messages)
+            ' The finished first item is passed over; the view the run began in is put back.
+            Assert.Equal({"The entered Event ID [1] is completed, a summary task, or has no predecessors.",
+                          "Process complete! Please check your save location to see the charts produced."}, oHost.Messages)
             Assert.Contains("Building weathertight", Rows(Chart(oHost, "6.mlj"), 6))
             Assert.Contains("Handover", Rows(Chart(oHost, "8.mlj"), 6))
+            Assert.Equal("Task Sheet", objProject.ActiveProject.CurrentView)
             frm.Close()
         End Using
     End Sub
@@ -110,10 +133,19 @@ Public Class ChartTests
             frm.btnRun.PerformClick()
             frm.cbTemplate.Text = "Select the Chart Template"
             frm.btnRun.PerformClick()
+            ' A template folder without the description template
+            Dim sBare = Path.Combine(oHost.Folder, "bare")
+            Directory.CreateDirectory(sBare)
+            File.Copy(Path.Combine(oHost.Templates, "CriticalPath.MTP"), Path.Combine(sBare, "CriticalPath.MTP"))
+            oHost.SetProfile("fldTemplateLocation", sBare)
+            frm.cbTemplate.Text = "CriticalPath"
+            frm.txtMilestoneID.Text = "6"
+            frm.btnRun.PerformClick()
             Assert.Equal({"Please enter a value",
                           "Please enter a valid ID",
                           "The entered Event ID [1] is completed, a summary task, or has no predecessors.",
-                          "The Milestones Professional Template selected is not available"}, oHost.Messages)
+                          "The Milestones Professional Template selected is not available",
+                          "Settings Invalid. The Milestones Professional Template location entered is not valid or does not contain the necessary template files required"}, oHost.Messages)
             Assert.Empty(Directory.GetFiles(oHost.Folder, "*.mlj"))
             frm.Close()
         End Using
@@ -134,6 +166,42 @@ Public Class ChartTests
             Assert.Equal(0, CInt(oTasks.UniqueID(6).ConstraintType))
             Assert.Equal(9, oTasks.Count)
             Assert.Empty(oHost.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IdentifyPathsPutsTheScheduleBackWhenItStopsShort()
+        Using oHost As New TestHost
+            oHost.SetRunProfile()
+            Dim oTasks = objProject.ActiveProject.Tasks
+            Dim oEvent = oTasks.UniqueID(6)
+            oEvent.ConstraintType = "Start No Earlier Than"
+            oEvent.ConstraintDate = "1/4/2027"
+            Dim oPaths As New clsCPInterface
+            oPaths.MilestoneTask = oEvent
+            oPaths.NumPaths = 2
+
+            ' An empty field the project does not know fails before the constraint is read.
+            oHost.SetProfile("cbEmptyField", "Nonsense")
+            oPaths.IdentifyPaths()
+            Assert.Equal(4, CInt(oEvent.ConstraintType))
+
+            ' A manually scheduled major event stops the run after the release.
+            oHost.SetProfile("cbEmptyField", "Text20")
+            oTasks.UniqueID(8).SetField(objProject.FieldNameToFieldConstant("Task Mode"), "Manually Scheduled")
+            oPaths.IdentifyPaths()
+            Assert.Equal(4, CInt(oEvent.ConstraintType))
+
+            ' Once it is automatic again, a target twenty years out leaves no task behind it.
+            oTasks.UniqueID(8).SetField(objProject.FieldNameToFieldConstant("Task Mode"), "Auto Scheduled")
+            oEvent.SetField(objProject.FieldNameToFieldConstant("Baseline Finish"), "1/4/2060")
+            oPaths.IdentifyPaths()
+            Assert.Equal(4, CInt(oEvent.ConstraintType))
+            Assert.Equal(#1/4/2027#, CDate(oEvent.ConstraintDate))
+            Assert.Equal(9, oTasks.Count)
+            Assert.Equal({"frmError"}, oHost.FormsShown)
+            Assert.Equal({"Cannot remove constraints/deadlines on major event tasks that are manually scheduled. Please see Common Error #5 for more information on this error. Process will now end.",
+                          "No Critical Path Found for [" & sMSID & "]"}, oHost.Messages)
         End Using
     End Sub
 

@@ -72,6 +72,23 @@ Public Class ListManagementTests
     End Sub
 
     <Fact>
+    Public Sub AUidAddedToASavedListIsOfferedForSavingOnClose()
+        Using oHost As New TestHost("Checks.txt")
+            Directory.CreateDirectory(Path.GetDirectoryName(ListFile(oHost)))
+            File.WriteAllText(ListFile(oHost), "Crit|UID|12")
+            Dim frm As New frmListMgmt
+            frm.Show()
+            Application.DoEvents()
+            frm.txtUID.Text = "2"
+            frm.btnAdd.PerformClick()
+            oHost.Answers.Enqueue(DialogResult.Yes)
+            frm.Close()
+            Assert.Equal({"Do you want to save your changes before exiting?"}, oHost.Messages)
+            Assert.Equal({"Crit|UID|12,2"}, ListLines(oHost))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RenameAndDeleteRewriteTheListFile()
         Using oHost As New TestHost
             Directory.CreateDirectory(Path.GetDirectoryName(ListFile(oHost)))

@@ -71,6 +71,29 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub ATargetDateTypedDayFirstIsStoredAsTyped()
+        Dim oCulture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using oHost As New TestHost
+                oHost.SetRunProfile()
+                Dim frm As New frmSettings
+                frm.Show()
+                Application.DoEvents()
+                frm.cbTargetField.SelectedIndex = frm.cbTargetField.FindStringExact("User Defined Date")
+                frm.txtTargetDate.Text = "25/12/2027"
+                GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.txtTargetDate, {EventArgs.Empty})
+                frm.btnSaveSettings.PerformClick()
+
+                Assert.Empty(oHost.Messages)
+                Assert.Equal(#12/25/2027#, CDate(sUserDefinedTargetDate))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ProfilesAreCreatedRenamedAndDeletedFromTheMenu()
         Using oHost As New TestHost
             Dim frm As New frmSettings
