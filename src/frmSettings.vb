@@ -173,7 +173,7 @@ Public Class frmSettings
         Dim sPathandFile As String
 
         sPathandFile = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) _
-                                 & "\OBTEREL Tools\CP Lists\CP_List_" & WorkingProfile.ProfileName & ".txt"
+                                 & "\OBTEREL Tools\CP Lists\CP_List_" & ClearInvalChars(WorkingProfile.ProfileName, "^") & ".txt"
 
         If File.Exists(sPathandFile) Then
             Kill(sPathandFile)
