@@ -406,14 +406,17 @@ ErrHandler:
 40:     On Error GoTo ErrHandler
 50:     If cbProfile.SelectedItem = "Default Profile" Then
 60:         MsgBox("Cannot rename the default profile", MsgBoxStyle.Information, sApp)
+65:         regList.Close()
 70:         Exit Sub
 80:     End If
 90:     sOldName = cbProfile.SelectedItem
 100:    strInput = InputBox("Enter the new name for the selected list.", sApp, cbProfile.SelectedItem)
 110:    If strInput = "" Then
+115:        regList.Close()
 120:        Exit Sub
 130:    ElseIf ProfExists(strInput) Then
 140:        MsgBox("Cannot have duplicate profile names", MsgBoxStyle.Information, sApp)
+145:        regList.Close()
 150:        Exit Sub
 160:    End If
 170:    WorkingProfile.SaveAs(strInput, True)
