@@ -468,7 +468,7 @@ Public Class frmMain
             iNumPaths = CInt(cbPaths.Text)
 
             ' Display settings are changed once, before the first item that passes its checks. They
-            ' are restored once after the loop or on any early exit.
+            ' are restored once, after the loop if they were set up, or on any early exit.
             If Not bDisplaySet Then setDisplayAndSetControls() : bDisplaySet = True
             Gather_Path_Info(True)
 
@@ -498,7 +498,9 @@ Public Class frmMain
 TrySkipping:
         Next p
 
-        restoreDisplayAndControls()
+        ' When every list item was passed over, the display was never set up, so only the alerts
+        ' turned off above are turned back on.
+        If bDisplaySet Then restoreDisplayAndControls() Else objProject.DisplayAlerts = True
 
         ' bChartSuccess is reset at the start of each run, so the closing message or activation
         ' happens only if a chart was produced this time.

@@ -99,7 +99,7 @@ Public Class ChartTests
             oHost.SetRunProfile()
             oHost.InstallMilestones()
             Directory.CreateDirectory(Path.Combine(oHost.Folder, "OBTEREL Tools", "CP Lists"))
-            File.WriteAllText(Path.Combine(oHost.Folder, "OBTEREL Tools", "CP Lists", "CP_List_Default Profile.txt"), "Weekly|UID|1,6,8")
+            File.WriteAllText(Path.Combine(oHost.Folder, "OBTEREL Tools", "CP Lists", "CP_List_Default Profile.txt"), "Weekly|UID|1,6,8" & vbCrLf & "Done|UID|1,1")
             SaveSetting("CriticalPath2020", "Profiles\Default Profile", "LastListSelected", "Weekly")
             Dim frm = oHost.ShowMain()
             Assert.Equal("Weekly", frm.cbLists.Text)
@@ -113,6 +113,11 @@ Public Class ChartTests
             Assert.Contains("Building weathertight", Rows(Chart(oHost, "6.mlj"), 6))
             Assert.Contains("Handover", Rows(Chart(oHost, "8.mlj"), 6))
             Assert.Equal("Task Sheet", objProject.ActiveProject.CurrentView)
+            ' A list whose every item is passed over leaves the view the user chose since.
+            objProject.ViewApply("Tracking Gantt")
+            frm.cbLists.Text = "Done"
+            frm.btnRun.PerformClick()
+            Assert.Equal("Tracking Gantt", objProject.ActiveProject.CurrentView)
             frm.Close()
         End Using
     End Sub
