@@ -580,7 +580,7 @@ Namespace Microsoft.Office.Interop.MSProject
 
     ''' <summary>
     ''' The task fields known here, with the numbers Project gives them (the add-in's own table in
-    ''' Main.8.vb lists the same ones); External Task, Task Mode and Active have numbers of our own.
+    ''' Main.FieldIds.vb lists the same ones); External Task, Task Mode and Active have numbers of our own.
     ''' </summary>
     Friend NotInheritable Class Fields
         Private Shared ReadOnly ByKeyMap As New Dictionary(Of String, FieldInfo)
