@@ -37,55 +37,37 @@ Public Class ListViewColumnSorter
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
 
         Dim compareResult As Integer
-        Dim s As Integer = 10
 
         Dim d1 As DateTime
         Dim d2 As DateTime
         compareResult = -1
 
-        s = 20
         Try
-            s = 30
             'compare all the other column, if the data type is correctly defined
             Select Case DataType
                 Case "DATE"
-                    s = 40
                     ' DateTime.Parse uses the current culture; text it rejects throws into the
                     ' Catch, so that pair is compared as plain text instead.
                     d1 = DateTime.Parse(CType(x, ListViewItem).SubItems(Col).Text)
-                    s = 50
                     d2 = DateTime.Parse(CType(y, ListViewItem).SubItems(Col).Text)
-                    s = 60
                     compareResult = System.DateTime.Compare(d1, d2)
-                    s = 70
                 Case "NUMBER"
-                    s = 80
                     ' Val reads only a leading number and gives 0 otherwise, so "12 days" is 12
                     ' and "n/a" is 0.
                     compareResult = (Val(CType(x, ListViewItem).SubItems(Col).Text)).CompareTo(Val(CType(y, ListViewItem).SubItems(Col).Text))
-                    s = 90
                 Case "TEXT", ""
                     'do nothing just sort in alphabetical order
                     'compare the two item
-                    s = 100
                     compareResult = ObjCompare.Compare(CType(x, ListViewItem).SubItems(Col).Text, CType(y, ListViewItem).SubItems(Col).Text)
-                    s = 110
             End Select
-            s = 120
         Catch ex As Exception
-            s = 130
             compareResult = ObjCompare.Compare(CType(x, ListViewItem).SubItems(Col).Text, CType(y, ListViewItem).SubItems(Col).Text)
-            s = 140
         End Try
-        s = 150
         ' Calculate correct return value based on object comparison
         If (order = SortOrder.Descending) Then
-            s = 160
             ' Descending sort is selected, return negative result of compare operation
             compareResult = compareResult * (-1)
-            s = 170
         End If
-        s = 180
         Return compareResult
 
     End Function

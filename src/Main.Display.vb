@@ -39,7 +39,7 @@ Module Main
 ' Any error jumps here and skips the remaining rows and the deadlines, so some tasks may keep
 ' their temporary values.
 ErrorTrap:
-220:    ShowError(CStr(Erl), CStr(Err.Number) & "-" & Err.Description, "Restore_Milestones", "Module Main", "")
+220:    ShowError(Erl(), Err.Number & "-" & Err.Description, "Restore_Milestones", "Module Main", "")
 End Sub
 
 ''' <summary>
@@ -69,7 +69,7 @@ Public Sub restoreDisplayAndControls()
 100: Exit Sub
 
 ErrorTrap:
-110:     ShowError(CStr(Erl), CStr(Err.Number) & "-" & Err.Description, "restoreDisplayAndControls", "Module Main", "")
+110:     ShowError(Erl(), Err.Number & "-" & Err.Description, "restoreDisplayAndControls", "Module Main", "")
 End Sub
 
 Public Sub setDisplayAndSetControls()

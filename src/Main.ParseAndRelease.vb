@@ -18,12 +18,9 @@ Partial Module Main
         'going to store the parsed values.
         Dim i As Integer 'simple looping variable.
         Dim vPredTemp As Object(,) 'array to hold all the predecessors stored in the text box in the detailed form.
-        Dim iNumOfPred As Integer
         Dim sPath As String
         Dim sLinkType As String
-        Dim sLastChar As String
         Dim iID As Integer
-        Dim lvi As ListViewItem
 
         ' One row per comma-separated entry plus one, because filling starts at row 1 and row 0
         ' stays unused. Example: "12FS,7SS+2d" splits into 2 parts, so rows 0 to 2 exist and
@@ -200,7 +197,6 @@ exit_it:
         'going to store the parsed values.
         Dim i As Integer 'simple looping variable.
         Dim vPredTemp As Object(,) 'array to hold all the predecessors stored in the text box in the detailed form.
-        Dim iNumOfPred As Integer
         ReDim vPredTemp(UBound(Split(sParsedPred, ",")) + 1, 1)
         iPointer = 1
         sText = vbNullString
@@ -273,7 +269,6 @@ exit_it:
     ''' </summary>
     Public Sub Release_Milestone()
 10:     Dim iCtr As Integer
-20:     Dim lvi As ListViewItem
 30:     Dim blnFlagErr As Boolean
 40:     Dim frmTemp As frmMain
 50:     Dim objTask As Object

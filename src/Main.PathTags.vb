@@ -21,9 +21,9 @@ Partial Module Main
     Private Sub ReTagPaths()
 
 10:     Dim iCount As Integer
-20:     Dim sT20 As String
+20:     Dim sTags As String
 
-30:     On Error GoTo Err_Renamed
+30:     On Error GoTo ErrHandler
         '   First clear the formula of the field, as there will be persistent old versions floating around
 40:     Call objProject.CustomFieldSetFormula(objProject.FieldNameToFieldConstant(sEmptyField), """""")
 
@@ -34,9 +34,9 @@ Partial Module Main
         '   Mark up path1 tasks
 70:     For iCount = 1 To UBound(P1Array)
 80:         If P1Array(iCount, 6) IsNot Nothing Then
-90:             sT20 = objProject.ActiveProject.Tasks.Item(CLng(P1Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
-100:            If sT20 <> "" Then
-110:                objProject.ActiveProject.Tasks.Item(CLng(P1Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sT20 & ",P1")
+90:             sTags = objProject.ActiveProject.Tasks.Item(CLng(P1Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
+100:            If sTags <> "" Then
+110:                objProject.ActiveProject.Tasks.Item(CLng(P1Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sTags & ",P1")
 120:            Else
 130:                objProject.ActiveProject.Tasks.Item(CLng(P1Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(P1Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & "P1")
 140:            End If
@@ -48,9 +48,9 @@ Partial Module Main
         '   Mark up path2 tasks
 190:    For iCount = 1 To UBound(P2Array)
 200:        If P2Array(iCount, 6) IsNot Nothing Then
-210:            sT20 = objProject.ActiveProject.Tasks.Item(CLng(P2Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
-220:            If sT20 <> "" Then
-230:                objProject.ActiveProject.Tasks.Item(CLng(P2Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sT20 & ",P2")
+210:            sTags = objProject.ActiveProject.Tasks.Item(CLng(P2Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
+220:            If sTags <> "" Then
+230:                objProject.ActiveProject.Tasks.Item(CLng(P2Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sTags & ",P2")
 240:            Else
 250:                objProject.ActiveProject.Tasks.Item(CLng(P2Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(P2Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & "P2")
 260:            End If
@@ -63,9 +63,9 @@ Partial Module Main
         '   Mark up path3 tasks
 320:    For iCount = 1 To UBound(P3Array)
 330:        If P3Array(iCount, 6) IsNot Nothing Then
-340:            sT20 = objProject.ActiveProject.Tasks.Item(CLng(P3Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
-350:            If sT20 <> "" Then
-360:                objProject.ActiveProject.Tasks.Item(CLng(P3Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sT20 & ",P3")
+340:            sTags = objProject.ActiveProject.Tasks.Item(CLng(P3Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
+350:            If sTags <> "" Then
+360:                objProject.ActiveProject.Tasks.Item(CLng(P3Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sTags & ",P3")
 370:            Else
 380:                objProject.ActiveProject.Tasks.Item(CLng(P3Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(P3Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & "P3")
 390:            End If
@@ -77,9 +77,9 @@ Partial Module Main
         '   Mark up path4 tasks
 450:    For iCount = 1 To UBound(P4Array)
 460:        If P4Array(iCount, 6) IsNot Nothing Then
-470:            sT20 = objProject.ActiveProject.Tasks.Item(CLng(P4Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
-480:            If sT20 <> "" Then
-490:                objProject.ActiveProject.Tasks.Item(CLng(P4Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sT20 & ",P4")
+470:            sTags = objProject.ActiveProject.Tasks.Item(CLng(P4Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
+480:            If sTags <> "" Then
+490:                objProject.ActiveProject.Tasks.Item(CLng(P4Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sTags & ",P4")
 500:            Else
 510:                objProject.ActiveProject.Tasks.Item(CLng(P4Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(P4Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & "P4")
 520:            End If
@@ -92,9 +92,9 @@ Partial Module Main
         '   Mark up path5 tasks
 580:    For iCount = 1 To UBound(P5Array)
 590:        If P5Array(iCount, 6) IsNot Nothing Then
-600:            sT20 = objProject.ActiveProject.Tasks.Item(CLng(P5Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
-610:            If sT20 <> "" Then
-620:                objProject.ActiveProject.Tasks.Item(CLng(P5Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sT20 & ",P5")
+600:            sTags = objProject.ActiveProject.Tasks.Item(CLng(P5Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField))
+610:            If sTags <> "" Then
+620:                objProject.ActiveProject.Tasks.Item(CLng(P5Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), sTags & ",P5")
 630:            Else
 640:                objProject.ActiveProject.Tasks.Item(CLng(P5Array(iCount, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(P5Array(iCount, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & "P5")
 650:            End If
@@ -109,7 +109,7 @@ Partial Module Main
 
 ' Erl() returns the numeric label of the failing line, which is why the body lines carry labels.
 ' Tags already written before the failure stay in the field.
-Err_Renamed:
+ErrHandler:
 730:    Call ShowError(Erl(), Err.Number & "-" & Err.Description, "ReTagPaths", "Module Main", "")
 
     End Sub
@@ -120,35 +120,33 @@ Err_Renamed:
     ''' path 2 joins path 1 at task 12, path 2 from task 40 and path 1 from task 12 both get ",P3".
     ''' </summary>
     Public Sub UpdateSubsequentPathProjectTags(sConnectionPath As String, iConnectionID As Integer, sTag As String)
-        Dim iTotDependencies As Integer
-        Dim bconnfnd As Boolean ' Added code to make sure each time same connection appears in project it does not do the connection each time.
-        Dim sPath
-        Dim Pathelement As Integer
+        Dim iRow As Integer
+        Dim bConnFound As Boolean ' Added code to make sure each time same connection appears in project it does not do the connection each time.
+        Dim aPath
         '-----------------------------------------------------------------------
         'Function Updating paths
         '-----------------------------------------------------------------------
         Do
             ' Fetched again on each pass because sConnectionPath moves to the next path in the
             ' chain.
-            sPath = GetArray(sConnectionPath)
-            Pathelement = 1
+            aPath = GetArray(sConnectionPath)
             ' Reset on each pass so that the search for the joining task starts again on the new
             ' path.
-            bconnfnd = False
+            bConnFound = False
             '   Mark up the tasks from the connection onwards
-            For iTotDependencies = 1 To UBound(sPath)
-                If sPath(iTotDependencies, 6) IsNot Nothing Then
+            For iRow = 1 To UBound(aPath)
+                If aPath(iRow, 6) IsNot Nothing Then
                     ' Once the joining task is found, the flag stays set, so every later row is
                     ' tagged. If the ID is never found, this pass tags nothing.
-                    If Not bconnfnd And sPath(iTotDependencies, 6) = iConnectionID Then bconnfnd = True
-                    If bconnfnd = True Then
+                    If Not bConnFound And aPath(iRow, 6) = iConnectionID Then bConnFound = True
+                    If bConnFound = True Then
                         ' The separator is added even when the field is empty, unlike in
                         ' ReTagPaths.
-                        Call objProject.ActiveProject.Tasks.Item(CLng(sPath(iTotDependencies, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(sPath(iTotDependencies, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & ",P" & sTag)
+                        Call objProject.ActiveProject.Tasks.Item(CLng(aPath(iRow, 6))).SetField(objProject.FieldNameToFieldConstant(sEmptyField), objProject.ActiveProject.Tasks.Item(CLng(aPath(iRow, 6))).GetField(objProject.FieldNameToFieldConstant(sEmptyField)) & ",P" & sTag)
                     End If
                 Else : Exit For
                 End If
-            Next iTotDependencies
+            Next iRow
 
             '   Follow the path that this one connects to
             Select Case sConnectionPath

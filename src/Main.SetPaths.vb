@@ -18,25 +18,25 @@ Partial Module Main
 170:
         ' Every statement carries a numeric label so that Erl can report in ShowError which step
         ' failed.
-        On Error GoTo L2
+        On Error GoTo ErrHandler
 180:
-        sPathTotalCount = 1
+        iPathTotalCount = 1
 190:
-        Dim s As Integer, sPriorSlack As String = CStr(-32768)
+        Dim iPath As Integer, sPriorSlack As String = "-32768"
 200:
-        s = 1
+        iPath = 1
 210:
-        ' sFoundNext starts True so the first slack group keeps s = 1. It is cleared after the
+        ' bFoundNext starts True so the first slack group keeps iPath = 1. It is cleared after the
         ' first tagged row, so each later change of slack moves on to the next path.
-        Dim sGetSlack As String, iPD_Check As String, x As Integer, sFoundNext As Boolean = True
+        Dim sGetSlack As String, sEventSlack As String, x As Integer, bFoundNext As Boolean = True
 220:
-        Dim iFirstLongestFinish As String, sSecondLongestFinish As String, sThirdLongestFinish As String
+        Dim sFirstLongestFinish As String, sSecondLongestFinish As String, sThirdLongestFinish As String
 230:
-        Dim u As Integer, sLoop As String, sFourthLongestFinish As String, z As Boolean = True
+        Dim iPathRows As Integer, iLoop As Integer, sFourthLongestFinish As String, bFirstRow As Boolean = True
 240:
-        u = 0
+        iPathRows = 0
 250:
-        sLoop = 1
+        iLoop = 1
 260:
         objProject.SelectSheet()
 270:
@@ -47,13 +47,13 @@ Partial Module Main
 280:
             If (objProject.ActiveCell.Task.Summary = False) Then
 290:
-                If (z) Then
+                If (bFirstRow) Then
 300:
-                    z = False
+                    bFirstRow = False
 310:
                     ' This check runs only for the first non-summary row. If that row is evtTask
                     ' and its slack text differs from the next row's, its field is cleared and its
-                    ' name kept. It is then skipped untagged through L0.
+                    ' name kept. It is then skipped untagged through MoveDown.
                     If evtTask.UniqueID = objProject.ActiveCell.Task.UniqueID Then
 320:
                         If (objProject.ActiveCell.Task.TotalSlack < 0) Then
@@ -61,11 +61,11 @@ Partial Module Main
                             ' The value is formatted without its sign and the minus is put back by
                             ' hand, so -2 and 2 give different text. Slacks that format to the
                             ' same text in iDurationUnit fall into one path.
-                            iPD_Check = "-" & CType(objProject.DurationFormat(Math.Abs(objProject.ActiveCell.Task.TotalSlack), iDurationUnit), String)
+                            sEventSlack = "-" & objProject.DurationFormat(Math.Abs(objProject.ActiveCell.Task.TotalSlack), iDurationUnit)
 340:
                         Else
 350:
-                            iPD_Check = CType(objProject.DurationFormat(objProject.ActiveCell.Task.TotalSlack, iDurationUnit), String)
+                            sEventSlack = objProject.DurationFormat(objProject.ActiveCell.Task.TotalSlack, iDurationUnit)
 360:
                         End If
 370:
@@ -73,15 +73,15 @@ Partial Module Main
 380:
                         If (objProject.ActiveCell.Task.TotalSlack < 0) Then
 390:
-                            sGetSlack = "-" & CType(objProject.DurationFormat(Math.Abs(objProject.ActiveCell.Task.TotalSlack), iDurationUnit), String)
+                            sGetSlack = "-" & objProject.DurationFormat(Math.Abs(objProject.ActiveCell.Task.TotalSlack), iDurationUnit)
 400:
                         Else
 410:
-                            sGetSlack = CType(objProject.DurationFormat(objProject.ActiveCell.Task.TotalSlack, iDurationUnit), String)
+                            sGetSlack = objProject.DurationFormat(objProject.ActiveCell.Task.TotalSlack, iDurationUnit)
 420:
                         End If
 430:
-                        If (iPD_Check = sGetSlack) Then
+                        If (sEventSlack = sGetSlack) Then
 440:
                             objProject.SelectRow(-1)
 450:
@@ -93,7 +93,7 @@ Partial Module Main
 480:
                             objProject.SelectRow(-1)
 490:
-                            GoTo L0
+                            GoTo MoveDown
 500:
                         End If
 510:
@@ -103,11 +103,11 @@ Partial Module Main
 530:
                 If (objProject.ActiveCell.Task.TotalSlack < 0) Then
 540:
-                    sGetSlack = "-" & CType(objProject.DurationFormat(Math.Abs(objProject.ActiveCell.Task.TotalSlack), iDurationUnit), String)
+                    sGetSlack = "-" & objProject.DurationFormat(Math.Abs(objProject.ActiveCell.Task.TotalSlack), iDurationUnit)
 550:
                 Else
 560:
-                    sGetSlack = CType(objProject.DurationFormat(objProject.ActiveCell.Task.TotalSlack, iDurationUnit), String)
+                    sGetSlack = objProject.DurationFormat(objProject.ActiveCell.Task.TotalSlack, iDurationUnit)
 570:
                 End If
 580:
@@ -115,22 +115,22 @@ Partial Module Main
                 ' so no row ever gets P6 or a path above iNumPaths.
                 If (sPriorSlack <> sGetSlack) Then
 590:
-                    If (Not sFoundNext) Then
-                        s = s + 1
+                    If (Not bFoundNext) Then
+                        iPath = iPath + 1
 600:
-                        u = 0
+                        iPathRows = 0
 610:
                     Else
 620:
-                        u = 1
+                        iPathRows = 1
 630:
                     End If
 640:
-                    If (s = 6) Then
+                    If (iPath = 6) Then
                         Exit For
                     End If
 650:
-                    If (Common.iNumPaths < s) Then
+                    If (Common.iNumPaths < iPath) Then
                         Exit For
                     End If
 660:
@@ -138,75 +138,75 @@ Partial Module Main
 670:
                     ' Both branches tag the current row with the current path number. The only
                     ' difference is whether the path number moved on first.
-                    If (s = 1) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "1")
+                    If (iPath = 1) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P1")
                     End If
 680:
-                    If (s = 2) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "2")
+                    If (iPath = 2) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P2")
                     End If
 690:
-                    If (s = 3) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "3")
+                    If (iPath = 3) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P3")
                     End If
 700:
-                    If (s = 4) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "4")
+                    If (iPath = 4) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P4")
                     End If
 710:
-                    If (s = 5) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "5")
+                    If (iPath = 5) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P5")
                     End If
 720:
-                    Common.StatBar("Determining Critical Path " & CType(s, String))
+                    Common.StatBar("Determining Critical Path " & iPath)
 730:
-                    sPathTotalCount = sPathTotalCount + 1
+                    iPathTotalCount = iPathTotalCount + 1
 740:
-                    u = u + 1
+                    iPathRows = iPathRows + 1
 750:
                 Else
 760:
-                    If (s = 1) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "1")
+                    If (iPath = 1) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P1")
                     End If
 770:
-                    If (s = 2) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "2")
+                    If (iPath = 2) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P2")
                     End If
 780:
-                    If (s = 3) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "3")
+                    If (iPath = 3) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P3")
                     End If
 790:
-                    If (s = 4) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "4")
+                    If (iPath = 4) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P4")
                     End If
 800:
-                    If (s = 5) Then
-                        objProject.SetTaskField(Common.sEmptyField, "P" + "5")
+                    If (iPath = 5) Then
+                        objProject.SetTaskField(Common.sEmptyField, "P5")
                     End If
 810:
-                    ' sPathTotalCount starts at 1, so it ends at the tagged row count plus one.
-                    Common.StatBar("Determining Critical Path " & CType(s, String))
+                    ' iPathTotalCount starts at 1, so it ends at the tagged row count plus one.
+                    Common.StatBar("Determining Critical Path " & iPath)
 820:
-                    sPathTotalCount = sPathTotalCount + 1
+                    iPathTotalCount = iPathTotalCount + 1
 830:
-                    u = u + 1
+                    iPathRows = iPathRows + 1
 840:
                 End If
 850:
-                ' When u reaches 1500, the CriticalPaths filter is rebuilt with one more excluded
+                ' When iPathRows reaches 1500, the CriticalPaths filter is rebuilt with one more excluded
                 ' slack value. The filter is then applied and the cursor goes back to the top. The
                 ' fifth time ends the walk.
-                If (u = 1500) Then
+                If (iPathRows = 1500) Then
 860:
-                    If (sLoop = 1) Then
+                    If (iLoop = 1) Then
 870:
-                        iFirstLongestFinish = sPriorSlack
+                        sFirstLongestFinish = sPriorSlack
 880:
                         ' This call overwrites the filter and must come first. Each later call
                         ' with an empty field name and "And" adds one more condition to it.
-                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", iFirstLongestFinish, , False, False)
+                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", sFirstLongestFinish, , False, False)
 890:
                         objProject.FilterEdit("CriticalPaths", True, , , , , "", "Summary", "equals", "no", "And", , False)
 900:
@@ -219,11 +219,11 @@ Partial Module Main
 930:
                         objProject.FilterApply("CriticalPaths")
 940:
-                    ElseIf (sLoop = 2) Then
+                    ElseIf (iLoop = 2) Then
 950:
                         sSecondLongestFinish = sPriorSlack
 960:
-                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", iFirstLongestFinish, , False, False)
+                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", sFirstLongestFinish, , False, False)
 970:
                         objProject.FilterEdit("CriticalPaths", True, , , , , "", "Total Slack", "does not equal", sSecondLongestFinish, "And", , False)
 980:
@@ -237,11 +237,11 @@ Partial Module Main
 1020:
                         objProject.FilterApply("CriticalPaths")
 1030:
-                    ElseIf (sLoop = 3) Then
+                    ElseIf (iLoop = 3) Then
 1040:
                         sThirdLongestFinish = sPriorSlack
 1050:
-                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", iFirstLongestFinish, , False, False)
+                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", sFirstLongestFinish, , False, False)
 1060:
                         objProject.FilterEdit("CriticalPaths", True, , , , , "", "Total Slack", "does not equal", sSecondLongestFinish, "And", , False)
 1070:
@@ -257,11 +257,11 @@ Partial Module Main
 1120:
                         objProject.FilterApply("CriticalPaths")
 1130:
-                    ElseIf (sLoop = 4) Then
+                    ElseIf (iLoop = 4) Then
 1140:
                         sFourthLongestFinish = sPriorSlack
 1150:
-                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", iFirstLongestFinish, , False, False)
+                        objProject.FilterEdit("CriticalPaths", True, True, True, , , "Total Slack", , "is greater than", sFirstLongestFinish, , False, False)
 1160:
                         objProject.FilterEdit("CriticalPaths", True, , , , , "", "Total Slack", "does not equal", sSecondLongestFinish, "And", , False)
 1170:
@@ -279,7 +279,7 @@ Partial Module Main
 1230:
                         objProject.FilterApply("CriticalPaths")
 1240:
-                    ElseIf (sLoop = 5) Then
+                    ElseIf (iLoop = 5) Then
 1250:
                         Exit For
 1260:
@@ -287,7 +287,7 @@ Partial Module Main
 1270:
                     objProject.SelectBeginning()
 1280:
-                    sLoop = sLoop + 1
+                    iLoop = iLoop + 1
 1290:
                 Else
 1300:
@@ -295,25 +295,25 @@ Partial Module Main
 1310:
                 End If
 1320:
-                sFoundNext = False
+                bFoundNext = False
 1330:
-                ' This skips the move down at L0 because the row handling above has already moved
-                ' the cursor. Summary rows fall through to L0 and advance untagged.
-                GoTo L1
+                ' This skips the move down at MoveDown because the row handling above has already moved
+                ' the cursor. Summary rows fall through to MoveDown and advance untagged.
+                GoTo NextRow
             End If
-L0:
+MoveDown:
 1340:
             objProject.SelectRow(1)
 1350:
-L1:
+NextRow:
 1360:
         Next x
 1370:
         On Error GoTo 0
 1380:
         Exit Sub
-L2:
+ErrHandler:
 1390:
-        ShowError(CStr(Erl), CStr(Err.Number) & "-" & Err.Description, "Set_Paths", "Module Main", "")
+        ShowError(Erl(), Err.Number & "-" & Err.Description, "Set_Paths", "Module Main", "")
     End Sub
 End Module

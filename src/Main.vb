@@ -14,7 +14,7 @@ Partial Module Main
     Public bFoundMSID As Boolean
     Public iCurrentID As Integer
     Public iCurrentStartDate As Date
-    Public sPathTotalCount As Integer 'Count the number of Paths on line 
+    Public iPathTotalCount As Integer 'Count the number of Paths on line 
     Public Parray1Count As Integer
     Public Parray2Count As Integer
     Public Parray3Count As Integer

@@ -24,7 +24,7 @@ Public Class frmCheckSchedule
     Private Const FILTERNAME As String = "Obterel CP Check Schedule"
     Private Const sApp As String = "Critical Path Check Schedule"
     Private Sub btnRun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRun.Click
-170:    On Error GoTo L0
+170:    On Error GoTo ErrHandler
         'reset text
 180:    lblSummLog.Text = DefText_SummLog
 190:    lblMultiCal.Text = DefText_MultiCal
@@ -35,7 +35,6 @@ Public Class frmCheckSchedule
 
 240:    btnRun.Enabled = False
 
-270:    Dim sCurrCal As String = objProject.ActiveProject.Calendar.Name
 
         'count the number of summaries with predecessors/successors
 280:    CheckStat("Checking for Summaries with Logic")
@@ -89,7 +88,7 @@ Public Class frmCheckSchedule
 560:    On Error GoTo 0
 570:    Exit Sub
 ' If a check fails, the labels keep their reset default text without counts.
-L0:
+ErrHandler:
 580:    ShowError(Erl(), Err.Number & "-" & Err.Description, "btnRun_Click", "frmCheckSchedule", "")
 590:    btnRun.Enabled = True
 

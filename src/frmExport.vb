@@ -20,7 +20,7 @@ Public Class frmExport
     ''' The look-in folder and the subfolder choice come from the working profile.
     ''' </summary>
     Private Sub frmExport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-10:     On Error GoTo L0
+10:     On Error GoTo ErrHandler
 20:     bEnableEvents = False
 30:     lvFiles.ListViewItemSorter = lvwSorter
 40:     txtLookIn.Text = WorkingProfile.txtLookIn
@@ -29,7 +29,7 @@ Public Class frmExport
 70:     LoadFileList()
 80:     On Error GoTo 0
 90:     Exit Sub
-L0:
+ErrHandler:
 100:    ShowError(Erl, Err.Number & "-" & Err.Description, "frmExport_Load", "Form frmExport", "")
     End Sub
 
@@ -99,7 +99,7 @@ L0:
     ''' picture becomes a blank slide of "Critical Path Charts.pptx" in the look-in folder.
     ''' </summary>
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
-10:     On Error GoTo L0
+10:     On Error GoTo ErrHandler
         Dim oMiles As Object
         Dim oPP As Object
         Dim oPres As Object
@@ -138,7 +138,7 @@ L0:
 280:    ShowMessage((UBound(sJpg) + 1) & " chart(s) exported. The presentation was saved to " & sPres)
 290:    On Error GoTo 0
 300:    Exit Sub
-L0:
+ErrHandler:
 310:    Me.Cursor = Cursors.Default
 320:    ShowError(Erl, Err.Number & "-" & Err.Description, "btnExport_Click", "Form frmExport", "")
     End Sub
@@ -151,14 +151,14 @@ L0:
     ''' Stores the folder and the subfolder choice in the working profile and lists the charts again.
     ''' </summary>
     Private Sub SaveAndRefresh()
-10:     On Error GoTo L0
+10:     On Error GoTo ErrHandler
 20:     WorkingProfile.txtLookIn = txtLookIn.Text
 30:     WorkingProfile.chkSubDir = chkSubDir.Checked
 40:     WorkingProfile.saveExportOptions()
 50:     LoadFileList()
 60:     On Error GoTo 0
 70:     Exit Sub
-L0:
+ErrHandler:
 80:     ShowError(Erl, Err.Number & "-" & Err.Description, "SaveAndRefresh", "Form frmExport", "")
     End Sub
 
@@ -168,7 +168,7 @@ L0:
     ''' rounded up, so that the sorter's NUMBER comparison reads it.
     ''' </summary>
     Private Sub LoadFileList()
-10:     On Error GoTo L0
+10:     On Error GoTo ErrHandler
         Dim lstItems As New List(Of ListViewItem)
         Dim sFile As String
         Dim fi As FileInfo
@@ -193,7 +193,7 @@ L0:
 180:    lvFiles.Items.AddRange(lstItems.ToArray())
 190:    On Error GoTo 0
 200:    Exit Sub
-L0:
+ErrHandler:
 210:    ShowError(Erl, Err.Number & "-" & Err.Description, "LoadFileList", "Form frmExport", "")
     End Sub
 

@@ -63,7 +63,7 @@ Public Class frmListMgmt
     ''' SaveList reads cbFilters.Text itself, so the saved filter is whatever is shown at save time.
     ''' </summary>
     Private Sub cbFilters_Click(sender As Object, e As EventArgs) Handles cbFilters.Click
-10:     On Error GoTo L0
+10:     On Error GoTo ErrHandler
 20:     If cbFilters.SelectedText <> ldLists(iCurrentList).Name And bEnableEvents = True Then
 30:         ldLists(iCurrentList).Value = cbFilters.SelectedText
 40:         If ldLists(iCurrentList).Type <> "FILTER" Then
@@ -72,7 +72,7 @@ Public Class frmListMgmt
 70:     End If
 80:     On Error GoTo 0
 90:     Exit Sub
-L0:
+ErrHandler:
 100:    ShowError(Erl, Err.Number & "-" & Err.Description, "cbFilters_Click", "Form frmListMgmt", "")
     End Sub
 
@@ -108,7 +108,7 @@ L0:
 20:     ' Prompt user for new list name
 30:     ' Create a new, blank list name in the array of list types
         ' Refresh and set selected list to the new blank list name
-40:     On Error GoTo L0
+40:     On Error GoTo ErrHandler
         Dim sNewList As String
         Dim i As Integer
 
@@ -136,7 +136,7 @@ L0:
 240:    End If
 250:    On Error GoTo 0
 260:    Exit Sub
-L0:
+ErrHandler:
 270:    ShowError(Erl, Err.Number & "-" & Err.Description, "mnuNew_Click", "Form frmListMgmt", "")
     End Sub
 
@@ -147,7 +147,7 @@ L0:
     Private Sub RenameToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RenameToolStripMenuItem.Click
 10:     ' Need to make sure the user isn't trying to rename to the same name the list already has
 20:     ' Need to loop through the current list array to make sure the desired new name isn't already in use
-30:     On Error GoTo L0
+30:     On Error GoTo ErrHandler
         Dim sNewName As String
         Dim iIndex As Integer
 
@@ -170,7 +170,7 @@ L0:
 200:    End If
 210:    On Error GoTo 0
 220:    Exit Sub
-L0:
+ErrHandler:
 230:    ShowError(Erl, Err.Number & "-" & Err.Description, "mnuRename_Click", "Form frmListMgmt", "")
     End Sub
 
@@ -216,7 +216,7 @@ L0:
     ''' </summary>
     Private Sub btnRemoveAll_Click(sender As Object, e As EventArgs) Handles btnRemoveAll.Click
 10:     ' If there are no items in the list, skip the removal
-20:     On Error GoTo L0
+20:     On Error GoTo ErrHandler
 30:     If lvUIDDisplay.Items.Count > 0 Then
             ' Loop through the list and count backwards from highest to lowest. This way we're... 
             ' ... deleting items from the "bottom up" preventing out of range errors when re-ordering
@@ -228,7 +228,7 @@ L0:
 80:     ldLists(iCurrentList).Value = ""
 90:     On Error GoTo 0
 100:    Exit Sub
-L0:
+ErrHandler:
 110:    ShowError(Erl, Err.Number & "-" & Err.Description, "btnRemoveAll_Click", "Form frmListMgmt", "")
     End Sub
 
@@ -243,7 +243,7 @@ L0:
 20:     ' Collect selected items that are at the bottom of the list into an array
 30:     ' Since the list will be re-ordered after each item is removed, remove them from the bottom up
 40:     ' .. so that we don't have to worry about the index numbers of removed items changing
-50:     On Error GoTo L0
+50:     On Error GoTo ErrHandler
 60:     If lvUIDDisplay.SelectedItems.Count = 0 Then Exit Sub
 
         Dim iListLoc, i As Integer
@@ -275,7 +275,7 @@ L0:
 300:    End If
 310:    On Error GoTo 0
 320:    Exit Sub
-L0:
+ErrHandler:
 330:    ShowError(Erl, Err.Number & "-" & Err.Description, "btnRemoveSel_Click", "Form frmListMgmt", "")
     End Sub
 
@@ -303,7 +303,7 @@ L0:
 10:     ' Load Profiles
 20:     ' Load lists for Profile
 30:     ' Load last used list
-40:     On Error GoTo L0
+40:     On Error GoTo ErrHandler
         ' Stays 0 when no last-used name is stored or the stored name is not among the lists.
         Dim iListPos As Integer
 50:     sConfigPath = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\OBTEREL Tools\CP Lists\"
@@ -343,7 +343,7 @@ L0:
 320:    bEnableEvents = True
 330:    On Error GoTo 0
 340:    Exit Sub
-L0:
+ErrHandler:
 350:    ShowError(Erl, Err.Number & "-" & Err.Description, "Form_Load", "Form frmListMgmt", "")
     End Sub
 #End Region
@@ -359,7 +359,7 @@ L0:
 10:     ' Validate the UID when messages are shown
 20:     ' Build the row from the active project (or mark the task as missing)
 30:     ' Append the UID to the current list's value
-40:     On Error GoTo L0
+40:     On Error GoTo ErrHandler
 50:     If (sUID = "" Or IsTask(sUID) = False) And bShowMessage = True Then
 60:         MsgBox("Please enter a valid UID", MsgBoxStyle.Critical, sApp)
 70:         Exit Sub
@@ -382,7 +382,7 @@ L0:
 200:    If InStr("," & ldLists(iCurrentList).Value & ",", "," & sUID & ",") = 0 Then ldLists(iCurrentList).Value = ldLists(iCurrentList).Value & "," & sUID
 210:    On Error GoTo 0
 220:    Exit Sub
-L0:
+ErrHandler:
 230:    ShowError(Erl, Err.Number & "-" & Err.Description, "AddUID", "Form frmListMgmt", "")
     End Sub
     ''' <summary>
@@ -396,7 +396,7 @@ L0:
 20:     ' Find each header then get the type and value associated with that header
 30:
 40:
-50:     On Error GoTo L0
+50:     On Error GoTo ErrHandler
         Dim ldTemp() As ListData
 60:     Dim iIndex As Integer = 0
 
@@ -428,7 +428,7 @@ L0:
 290:    GatherListData = ldTemp
 300:    On Error GoTo 0
 310:    Exit Function
-L0:
+ErrHandler:
 320:    ShowError(Erl, Err.Number & "-" & Err.Description, "GatherListData", "Form frmListMgmt", "")
     End Function
 
@@ -445,7 +445,7 @@ L0:
 20:     ' iSelection is the index of the list we want to load into the cbLists ddbox (pass in 0 for the first index in ldData())
 30:
 40:
-50:     On Error GoTo L0
+50:     On Error GoTo ErrHandler
         Dim arSplit() As String
         Dim i As Integer
 60:     cbLists.Items.Clear()
@@ -482,7 +482,7 @@ L0:
 350:    End If
 360:    On Error GoTo 0
 370:    Exit Sub
-L0:
+ErrHandler:
 380:    ShowError(Erl, Err.Number & "-" & Err.Description, "LoadListData", "Form frmListMgmt", "")
     End Sub
 
@@ -493,7 +493,7 @@ L0:
     ''' </summary>
     Private Sub LoadFilterData()
 10:     ' Load the active project's custom task filters into the filter drop-down
-20:     On Error GoTo L0
+20:     On Error GoTo ErrHandler
 30:     bEnableEvents = False
 40:     cbFilters.Items.Clear()
         Dim CoreItem As Object
@@ -506,7 +506,7 @@ L0:
 100:    bEnableEvents = True
 110:    On Error GoTo 0
 120:    Exit Sub
-L0:
+ErrHandler:
 130:    ShowError(Erl, Err.Number & "-" & Err.Description, "LoadFilterData", "Form frmListMgmt", "")
     End Sub
     ''' <summary>
@@ -515,7 +515,7 @@ L0:
     ''' </summary>
     Private Sub ListSelection()
 10:     ' Offer to save the current list before loading the selected one
-20:     On Error GoTo L0
+20:     On Error GoTo ErrHandler
 30:     If CheckForListChanges() = True Then
             Dim iResponse As MsgBoxResult
 40:         iResponse = MsgBox("You have unsaved changes for this list [" & ldLists(iCurrentList).Name & "]. Would you like to save now?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, sApp)
@@ -528,7 +528,7 @@ L0:
 110:    bShowTypeChangeWarning = True
 120:    On Error GoTo 0
 130:    Exit Sub
-L0:
+ErrHandler:
 140:    ShowError(Erl, Err.Number & "-" & Err.Description, "ListSelection", "Form frmListMgmt", "")
     End Sub
     ''' <summary>
@@ -537,7 +537,7 @@ L0:
     ''' </summary>
     Private Sub ProfileSelection()
 10:     ' Offer to save the current lists before loading the selected profile's lists
-20:     On Error GoTo L0
+20:     On Error GoTo ErrHandler
 30:     If CheckForListChanges() = True Then
             Dim iResponse As MsgBoxResult
 40:         iResponse = MsgBox("You currently have unsaved changes you made to the lists for Settings Profile [" & sCurrentProf & "]. Do you want to save now?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, sApp)
@@ -553,7 +553,7 @@ L0:
 130:    bShowTypeChangeWarning = True
 140:    On Error GoTo 0
 150:    Exit Sub
-L0:
+ErrHandler:
 160:    ShowError(Erl, Err.Number & "-" & Err.Description, "ProfileSelection", "Form frmListMgmt", "")
     End Sub
 
@@ -577,7 +577,7 @@ L0:
 60:     On Error Resume Next
         ' Delete the File for the current profile name
 70:     Kill(sConfigPath & Replace(LIST_FILE, "[PROFILE]", sCuProf))
-80:     On Error GoTo L0
+80:     On Error GoTo ErrHandler
 90:     If Not Directory.Exists(Strings.Left(sConfigPath, InStrRev(sConfigPath, "\", Len(sConfigPath) - 1))) Then
 100:        MkDir(Strings.Left(sConfigPath, InStrRev(sConfigPath, "\", Len(sConfigPath) - 1)))
 110:        MkDir(sConfigPath)
@@ -600,7 +600,7 @@ L0:
 
 210:    On Error GoTo 0
 220:    Exit Sub
-L0:
+ErrHandler:
 230:    ShowError(Erl, Err.Number & "-" & Err.Description, "ExportList", "Form frmListMgmt", "")
     End Sub
 
@@ -614,7 +614,7 @@ L0:
 10:     '1. Loop through the list array and find the listname we want to save
 20:
 30:
-40:     On Error GoTo L0
+40:     On Error GoTo ErrHandler
         Dim i As Integer
 50:     For i = LBound(ldLists) To UBound(ldLists)
 60:         If ldLists(i).Name = sListName Then
@@ -633,11 +633,11 @@ L0:
                         Exit Sub
 140:                End If
                     ' If we have UID entries, update the listdata array.
-                    Dim iiUid As ListViewItem
+                    Dim itmUID As ListViewItem
 150:                ldLists(i).Type = "UID"
 160:                ldLists(i).Value = ""
-170:                For Each iiUid In lvUIDDisplay.Items()
-180:                    ldLists(i).Value = ldLists(i).Value & iiUid.Text & ","
+170:                For Each itmUID In lvUIDDisplay.Items()
+180:                    ldLists(i).Value = ldLists(i).Value & itmUID.Text & ","
 190:                Next
 200:                If ldLists(i).Value <> "" Then ldLists(i).Value = Strings.Left(ldLists(i).Value, Len(ldLists(i).Value) - 1)
 210:            ElseIf radbtnFilter.Checked = True Then
@@ -652,7 +652,7 @@ L0:
 
 280:    On Error GoTo 0
 290:    Exit Sub
-L0:
+ErrHandler:
 300:    ShowError(Erl, Err.Number & "-" & Err.Description, "SaveList", "Form frmListMgmt", "")
     End Sub
 
@@ -664,7 +664,7 @@ L0:
     ''' </summary>
     Private Sub DeleteList(bConfirmMsg As Boolean, Optional iListIndex As Object = Nothing)
         ' bConfirmMsg - true = Ask the user if they're sure before deleting the list
-10:     On Error GoTo L0
+10:     On Error GoTo ErrHandler
         Dim sDelList, sNewPath, sListValue As String
         Dim iResponse As MsgBoxResult
         Dim i As Integer
@@ -696,7 +696,7 @@ L0:
 220:    LoadListData(ldLists, 0)
 230:    On Error GoTo 0
 240:    Exit Sub
-L0:
+ErrHandler:
 250:    ShowError(Erl, Err.Number & "-" & Err.Description, "DeleteList", "Form frmListMgmt", "")
     End Sub
     ''' <summary>
@@ -705,7 +705,7 @@ L0:
     Private Function IsUnique(sUID As String) As Boolean
         ' Returns false if the UID is not unique
 10:     ' Returns true if the UID is unique
-20:     On Error GoTo L0
+20:     On Error GoTo ErrHandler
         Dim CoreItem As ListViewItem
 30:     IsUnique = True ' Assume True until we find proof otherwise
 40:     For Each CoreItem In lvUIDDisplay.Items
@@ -715,7 +715,7 @@ L0:
 80:     Next
 90:     On Error GoTo 0
 100:    Exit Function
-L0:
+ErrHandler:
 110:    ShowError(Erl, Err.Number & "-" & Err.Description, "IsUnique", "Form frmListMgmt", "")
     End Function
     ''' <summary>
@@ -730,10 +730,10 @@ L0:
 40:         IsTask = False
 50:         Exit Function
 60:     Else
-70:         On Error GoTo L0
+70:         On Error GoTo ErrHandler
 80:         tTaskTest = objProject.ActiveProject.Tasks.UniqueID(CLng(sUID))
 90:         Return True
-L0:
+ErrHandler:
 100:        Return False
         End If
     End Function
@@ -741,7 +741,7 @@ L0:
     Private Sub CloseProcess()
 
 10:     ' If the user hasn't chosen to delete a list STILL containing data, define active list
-20:     On Error GoTo L0
+20:     On Error GoTo ErrHandler
 
 30:     If CheckForListChanges() = True And bCloseBlankNoSave = False Then
             ' If there are unsaved changes, then ask if they want to export them or not
@@ -757,7 +757,7 @@ L0:
 
 100:    On Error GoTo 0
 110:    Exit Sub
-L0:
+ErrHandler:
 120:    ShowError(Erl, Err.Number & "-" & Err.Description, "CloseProcess", "Form frmListMgmt", "")
     End Sub
 
@@ -770,7 +770,7 @@ L0:
     Private Sub SetListType(sMode As String)
 10:     ' Store the mode on the current list
 20:     ' then set up the controls for that mode
-30:     On Error GoTo L0
+30:     On Error GoTo ErrHandler
         Dim i As Integer
 40:     For i = LBound(ldLists) To UBound(ldLists)
 50:         If ldLists(i).Name = ldLists(iCurrentList).Name And ldLists(i).Type <> sMode Then
@@ -814,7 +814,7 @@ L0:
 
 380:    On Error GoTo 0
 390:    Exit Sub
-L0:
+ErrHandler:
 400:    ShowError(Erl, Err.Number & "-" & Err.Description, "SetListType", "Form frmListMgmt", "")
     End Sub
 
@@ -826,7 +826,7 @@ L0:
     Private Function CheckForListChanges() As Boolean
 10:     ' Because CheckForListChanges() is mostly used before actual save, the Current Name will have already been updated. Therefore..
 20:     '.. the current version of ldLists will hold proper Name (old and new)
-30:     On Error GoTo L0
+30:     On Error GoTo ErrHandler
         Dim ldSaveLocation() As ListData
 40:     ldSaveLocation = GatherListData(sConfigPath & Replace(LIST_FILE, "[PROFILE]", ClearInvalChars(sCurrentProf, "^")))
 
@@ -846,7 +846,7 @@ L0:
 150:    CheckForListChanges = False
 160:    On Error GoTo 0
 170:    Exit Function
-L0:
+ErrHandler:
 180:    ShowError(Erl, Err.Number & "-" & Err.Description, "CheckForListChanges", "Form frmListMgmt", "")
     End Function
 

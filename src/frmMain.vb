@@ -45,7 +45,7 @@ Public Class frmMain
     Private Sub DocumentationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DocumentationToolStripMenuItem.Click
 
         ' The help PDF is expected in the same folder as the add-in assembly.
-        Dim strFilePath As String = IO.Path.Combine(IO.Path.GetDirectoryName(CType(AddinModule.CurrentInstance, Object).GetType.Assembly.Location), USERGUIDEFILENAME)
+        Dim strFilePath As String = IO.Path.Combine(IO.Path.GetDirectoryName(AddinModule.CurrentInstance.GetType.Assembly.Location), USERGUIDEFILENAME)
 
         If IO.File.Exists(strFilePath) Then Process.Start(strFilePath) Else Common.ShowMessage("Could not find the offline help documentation installed on your computer. The tool expects the file to be installed here:" & vbCrLf & vbCrLf & strFilePath)
 
@@ -130,7 +130,7 @@ Public Class frmMain
 
         ' Run stays disabled while processing, and every exit path enables it again.
         btnRun.Enabled = False
-        If objProject Is Nothing Then objProject = CType(System.Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application"), Microsoft.Office.Interop.MSProject.Application)
+        If objProject Is Nothing Then objProject = System.Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application")
 
         ' save these options to the current profile in use
         WorkingProfile.cbTemplate = cbTemplate.Text
@@ -275,7 +275,7 @@ Public Class frmMain
         Call Do_OutlineShowAllTasks()
 
         sTableName = objProject.ActiveProject.CurrentTable
-        SaveSetting("CriticalPath2020", "Profiles" & "\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", cbLists.Text)
+        SaveSetting("CriticalPath2020", "Profiles\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", cbLists.Text)
 
 
         If cbLists.Text <> "" And cbLists.Text <> "Not Applicable" Then
@@ -753,7 +753,7 @@ Err_HndlR:
         Dim i As Integer
 
         ' load the lists, if it exists
-        Dim CritPathList_FILE As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\OBTEREL Tools\CP Lists\" & Replace(LIST_FILE, "[PROFILE]", CStr(Common.ClearInvalChars(WorkingProfile.ProfileName, "^")))
+        Dim CritPathList_FILE As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\OBTEREL Tools\CP Lists\" & Replace(LIST_FILE, "[PROFILE]", Common.ClearInvalChars(WorkingProfile.ProfileName, "^"))
         Dim iCurrListSelected As Integer = 0
 
         If System.IO.File.Exists(CritPathList_FILE) Then
@@ -792,7 +792,7 @@ Err_HndlR:
                     ' The offset of 1 is needed because index 0 is "Not Applicable"; for example,
                     ' the list with c = 2 sits at combo index 3. With duplicate names the last
                     ' match wins.
-                    If ldLists(c).Name = GetSetting("CriticalPath2020", "Profiles" & "\" & CStr(ClearInvalChars(WorkingProfile.ProfileName, "^")), "LastListSelected", "Not Applicable") Then iCurrListSelected = ((c + 1))
+                    If ldLists(c).Name = GetSetting("CriticalPath2020", "Profiles\" & ClearInvalChars(WorkingProfile.ProfileName, "^"), "LastListSelected", "Not Applicable") Then iCurrListSelected = c + 1
                     c = c + 1
                 End If
             Next
@@ -879,7 +879,7 @@ Err_HndlR:
 
     Private Sub ShowHideUserDates()
         Me.SuspendLayout()
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0! * 1, 96.0! * 1)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
 
         ' A date box appears only when its setting is "User Defined Date" and no valid date is

@@ -325,7 +325,7 @@ ErrHandler:
                     ' The display name "Phy % Complete" is looked up under the field name
                     ' PhysicalPercentComplete.
                     SetItemData(cb, cb.Items.Count - 1, _
-                                CType(objProject, MSProject._MSProject).FieldNameToFieldConstant("PhysicalPercentComplete", MSProject.PjFieldType.pjTask))
+                                objProject.FieldNameToFieldConstant("PhysicalPercentComplete", MSProject.PjFieldType.pjTask))
                 ' These entries are not task fields, so their item data is 0 rather than a field
                 ' constant.
                 Case "Status Date", "User Defined Date", ""
@@ -334,13 +334,13 @@ ErrHandler:
                     ' Field constants come from objProject, so objProject must be set before this
                     ' form loads.
                     SetItemData(cb, cb.Items.Count - 1, _
-                                CType(objProject, MSProject._MSProject).FieldNameToFieldConstant(LeftString, MSProject.PjFieldType.pjTask))
+                                objProject.FieldNameToFieldConstant(LeftString, MSProject.PjFieldType.pjTask))
             End Select
             If (LeftString & RightString) = CurrentValue Then cb.SelectedIndex = cb.Items.Count - 1
         Else
             For i = 1 To RepTimes
                 cb.Items.Add(GetCustomName(LeftString & CStr(i) & RightString))
-                SetItemData(cb, cb.Items.Count - 1, CType(objProject, MSProject._MSProject).FieldNameToFieldConstant(LeftString & CStr(i) & RightString, MSProject.PjFieldType.pjTask))
+                SetItemData(cb, cb.Items.Count - 1, objProject.FieldNameToFieldConstant(LeftString & CStr(i) & RightString, MSProject.PjFieldType.pjTask))
                 If (LeftString & CStr(i) & RightString) = CurrentValue Then cb.SelectedIndex = cb.Items.Count - 1
             Next i
         End If

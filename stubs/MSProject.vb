@@ -49,12 +49,7 @@ Namespace Microsoft.Office.Interop.MSProject
         pjResourceUsage = 15
     End Enum
 
-    Public Interface _MSProject
-        Function FieldNameToFieldConstant(FieldName As String, Optional FieldType As PjFieldType = PjFieldType.pjTask) As Integer
-    End Interface
-
     Public Class Application
-        Implements _MSProject
 
         Private mProject As New Project()
         Private mOpened As Boolean
@@ -91,8 +86,7 @@ Namespace Microsoft.Office.Interop.MSProject
 
         ' ---- Fields ----
 
-        Public Function FieldNameToFieldConstant(FieldName As String, Optional FieldType As PjFieldType = PjFieldType.pjTask) As Integer _
-                Implements _MSProject.FieldNameToFieldConstant
+        Public Function FieldNameToFieldConstant(FieldName As String, Optional FieldType As PjFieldType = PjFieldType.pjTask) As Integer
             Return Fields.ByName(FieldName).Id
         End Function
 
