@@ -103,8 +103,8 @@ Partial Module Main
 130:    Call Do_OutlineShowAllTasks
 
 140:    Call objProject.CustomFieldSetFormula(objProject.FieldNameToFieldConstant(sEmptyField), """""")
-150:    Call objProject.CustomFieldProperties(objProject.FieldNameToFieldConstant(sEmptyField), 1, 11, False, False)
-160:    Call objProject.CustomFieldProperties(objProject.FieldNameToFieldConstant(sEmptyField), 0, 10, False, False)
+150:    Call objProject.CustomFieldProperties(objProject.FieldNameToFieldConstant(sEmptyField), MSProject.PjCustomFieldAttribute.pjFieldAttributeFormula, MSProject.PjSummaryCalc.pjCalcFormula, False, False)
+160:    Call objProject.CustomFieldProperties(objProject.FieldNameToFieldConstant(sEmptyField), MSProject.PjCustomFieldAttribute.pjFieldAttributeNone, MSProject.PjSummaryCalc.pjCalcNone, False, False)
 
         'release milestones if necessary
 170:    sMSIDName = evtTask.Name

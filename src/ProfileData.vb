@@ -227,7 +227,7 @@ Public Class ProfileData
         If RegistryManip.GetRegSetting(sCurrProfKey, "cbAppendFieldID", "0") = "0" And cbAppendField <> "" Then
             ' Upgrade appropriate fields to Field IDs instead of field names
             If objProject IsNot Nothing Then
-                RegistryManip.SaveRegSetting(sCurrProfKey, "cbAppendFieldID", CLng(objProject.FieldNameToFieldConstant(cbAppendField, 0)))
+                RegistryManip.SaveRegSetting(sCurrProfKey, "cbAppendFieldID", CLng(objProject.FieldNameToFieldConstant(cbAppendField, Microsoft.Office.Interop.MSProject.PjFieldType.pjTask)))
             End If
         End If
         mvarcbAppendFieldID = RegistryManip.GetRegSetting(sCurrProfKey, "cbAppendFieldID", "0")
@@ -239,7 +239,7 @@ Public Class ProfileData
         If RegistryManip.GetRegSetting(sCurrProfKey, "cbContractFieldID", "0") = "0" And cbContractField <> "" And cbContractField <> "User Defined Date" Then
             ' Upgrade appropriate fields to Field IDs instead of field names
             If objProject IsNot Nothing Then
-                RegistryManip.SaveRegSetting(sCurrProfKey, "cbContractFieldID", CLng(objProject.FieldNameToFieldConstant(cbContractField, 0)))
+                RegistryManip.SaveRegSetting(sCurrProfKey, "cbContractFieldID", CLng(objProject.FieldNameToFieldConstant(cbContractField, Microsoft.Office.Interop.MSProject.PjFieldType.pjTask)))
             End If
         End If
         mvarcbContractFieldID = RegistryManip.GetRegSetting(sCurrProfKey, "cbContractFieldID", "0")
@@ -247,7 +247,7 @@ Public Class ProfileData
         If RegistryManip.GetRegSetting(sCurrProfKey, "cbDescPrependFieldID", "0") = "0" And cbDescPrependField <> "" Then
             ' Upgrade appropriate fields to Field IDs instead of field names
             If objProject IsNot Nothing Then
-                RegistryManip.SaveRegSetting(sCurrProfKey, "cbDescPrependFieldID", CLng(objProject.FieldNameToFieldConstant(cbDescPrependField, 0)))
+                RegistryManip.SaveRegSetting(sCurrProfKey, "cbDescPrependFieldID", CLng(objProject.FieldNameToFieldConstant(cbDescPrependField, Microsoft.Office.Interop.MSProject.PjFieldType.pjTask)))
             End If
         End If
         mvarcbDescPrependFieldID = RegistryManip.GetRegSetting(sCurrProfKey, "cbDescPrependFieldID", "0")

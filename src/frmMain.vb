@@ -646,11 +646,11 @@ Err_HndlR:
                 On Error Resume Next
                 If cbEventType.Text = "Settings Default" Then
                     If sMSIDField <> "" And objProject.ActiveCell.Task Is Nothing = False Then
-                        txtMilestoneID.Text = objProject.ActiveCell.Task.GetField(objProject.FieldNameToFieldConstant(sMSIDField, 0))
+                        txtMilestoneID.Text = objProject.ActiveCell.Task.GetField(objProject.FieldNameToFieldConstant(sMSIDField, PjFieldType.pjTask))
                     End If
                 Else
                     If objProject.ActiveCell.Task Is Nothing = False Then
-                        txtMilestoneID.Text = objProject.ActiveCell.Task.GetField(objProject.FieldNameToFieldConstant(cbEventType.Text, 0))
+                        txtMilestoneID.Text = objProject.ActiveCell.Task.GetField(objProject.FieldNameToFieldConstant(cbEventType.Text, PjFieldType.pjTask))
                     End If
                 End If
                 On Error GoTo Err_HndlR
