@@ -195,9 +195,9 @@ Partial Module Main
 840:
                 End If
 850:
-                ' When iPathRows reaches 1500, the CriticalPaths filter is rebuilt with one more excluded
-                ' slack value. The filter is then applied and the cursor goes back to the top. The
-                ' fifth time ends the walk.
+                ' When iPathRows reaches 1500, the CriticalPaths filter is rebuilt with one more
+                ' excluded slack value. The filter is then applied and the cursor goes back to the
+                ' top. The fifth time ends the walk.
                 If (iPathRows = 1500) Then
 860:
                     If (iLoop = 1) Then
@@ -297,8 +297,8 @@ Partial Module Main
 1320:
                 bFoundNext = False
 1330:
-                ' This skips the move down at MoveDown because the row handling above has already moved
-                ' the cursor. Summary rows fall through to MoveDown and advance untagged.
+                ' This skips MoveDown because the row handling above has already moved the cursor.
+                ' Summary rows fall through to MoveDown and advance untagged.
                 GoTo NextRow
             End If
 MoveDown:
